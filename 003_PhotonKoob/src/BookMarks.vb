@@ -1,0 +1,48 @@
+Friend Class BookMarks
+    Private WithEvents _rd As Reader
+    Public Sub New(ByVal rd As Reader)
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        _rd = rd
+        LoadBookmarks()
+
+    End Sub
+
+    ''' <summary>
+    ''' Each entry reads "ChapterName : Page-N", and the selection handler parses that exact form
+    ''' back into a page number. PageList is walked from 1 to Count.
+    ''' </summary>
+    Private Sub LoadBookmarks()
+        lstBookmar.Items.Clear()
+
+        Dim i As Int32
+        Dim pg As Page
+        For i = 1 To PageList.Count
+            pg = PageList.Item(i)
+            If pg.BookMarked Then
+                lstBookmar.Items.Add(pg.ChapterName & " : Page-" & pg.PageNo)
+            End If
+        Next
+    End Sub
+
+    Private Sub lstBookmar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBookmar.SelectedIndexChanged
+        If lstBookmar.SelectedItems.Count = 0 Then Exit Sub
+
+        ' Any error in parsing or jumping is skipped, so the reader stays on its current page.
+        On Error Resume Next
+        Dim s As String = lstBookmar.SelectedItem.ToString
+        Dim sb() As String = s.Split(":")
+        Dim pageParts() As String = sb(1).Split("-")
+        _rd.GotoPage(CInt(pageParts(1).Trim))
+    End Sub
+
+    ''' <summary>
+    ''' KeyPreview is set, so Escape closes the window even while the list has focus.
+    ''' </summary>
+    Private Sub BookMarks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Me.Close()
+    End Sub
+End Class
