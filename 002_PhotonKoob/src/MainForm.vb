@@ -27,7 +27,7 @@ Partial Class MainForm
         Dim fd As New SaveFileDialog()
         With fd
             .Filter = "Koob files(*.koob)|*.koob"
-            .InitialDirectory = KoobEnums.CURRENTKOOBDIR
+            .InitialDirectory = CURRENTKOOBDIR
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 File.Copy(KOOB_TEMPLATE, .FileName, True)
                 Dim bn = Path.GetFileNameWithoutExtension(.FileName)
@@ -751,7 +751,7 @@ Partial Class MainForm
     Private Sub butPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPreview.Click
         Try
             If File.Exists(CurrentBookPath) Then _
-               System.Diagnostics.Process.Start(Path.GetDirectoryName(Application.ExecutablePath) & "\KoobReader.exe ", Chr(34) & CurrentBookPath & Chr(34))
+               System.Diagnostics.Process.Start(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "KoobReader.exe"), Chr(34) & CurrentBookPath & Chr(34))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -885,7 +885,7 @@ Partial Class MainForm
     Private Sub HelpContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpContentsToolStripMenuItem.Click
         Try
             Dim url = Path.GetDirectoryName(Application.ExecutablePath)
-            System.Diagnostics.Process.Start(url & "\KoobReader.exe ", Chr(34) & url & "\" & "Koober User Guide.koob" & Chr(34))
+            System.Diagnostics.Process.Start(Path.Combine(url, "KoobReader.exe"), Chr(34) & Path.Combine(url, "Koober User Guide.koob") & Chr(34))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -908,5 +908,179 @@ Partial Class MainForm
     End Sub
 
 
+
+    'Open the connection to the current book and set up the command on it
+    Private Sub FirstSetBook()
+        If cn IsNot Nothing Then cn.Close()
+        cn = New SQLiteConnection(ConnString.Replace("#FPATH#", CurrentBookPath))
+        cn.Open()
+        If cm IsNot Nothing Then cm.Dispose()
+        cm = New SQLiteCommand
+        cm.Connection = cn
+    End Sub
+
+    'Fill the primary data tab. A stored password means the book is finalized
+    Private Sub LoadBook()
+        cm.Parameters.Clear()
+        cm.CommandText = "SELECT TITLE,SUBTITLE,AUTHOR,PUBLISHDATE,BOOKSIZE,CREATEDAPP,APPVERSION,DBVERSION,PASSWORD FROM PRIMARYDATA"
+        dr = cm.ExecuteReader
+        If dr.Read Then
+            txtTitle.Text = dr(0)
+            txtSubTitle.Text = dr(1)
+            txtAuthor.Text = dr(2)
+            dtpPub.Value = CDate(dr(3))
+            txtKoobSize.Text = dr(4)
+            lblCreatedby.Text = "Created by " & dr(5) & " V:" & dr(6)
+            lblDBVersion.Text = "Koob DB version " & dr(7)
+            CurrPw = IIf(dr.IsDBNull(8), "", dr(8))
+        End If
+        dr.Close()
+        txtKoobSize_Validated(Nothing, Nothing)
+        lblBigTitle.Text = txtTitle.Text
+        SetFinalizeButtons(String.IsNullOrEmpty(CurrPw))
+    End Sub
+
+    'List the parameters with the icon of their kind
+    Private Sub LoadParameters()
+        tvwParameters.Nodes.Clear()
+        cm.Parameters.Clear()
+        cm.CommandText = "SELECT PARM,PARMTYPE FROM PARAMETERS ORDER BY PARM"
+        dr = cm.ExecuteReader
+        While dr.Read
+            Dim icon As String = ParameterIcon(dr(1))
+            Dim n = tvwParameters.Nodes.Add(dr(0), dr(0), icon, icon)
+            n.Tag = dr(1)
+        End While
+        dr.Close()
+    End Sub
+
+    Private Function ParameterIcon(ByVal parmtype As String) As String
+        Select Case parmtype
+            Case "I" : Return "imagetype.ico"
+            Case "R" : Return "richtext.ico"
+            Case "C" : Return "yesno.ico"
+            Case "W" : Return "numeric.ico"
+            Case "Y" : Return "font.ico"
+            Case "X" : Return "color.ico"
+            Case Else : Return "bigtext.ico"
+        End Select
+    End Function
+
+    'Show the value control of the selected parameter's kind with its value
+    Private Sub tvwParameters_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+        Dim parm As String = e.Node.Text
+        pnlPic.Visible = (e.Node.Tag = "I")
+        rtbPreview.Visible = (e.Node.Tag = "R")
+        cboYesNo.Visible = (e.Node.Tag = "C")
+        TxtMargins.Visible = (e.Node.Tag = "W")
+        butFont.Visible = (e.Node.Tag = "Y")
+        butColor.Visible = (e.Node.Tag = "X")
+        txtBackText.Visible = (e.Node.Tag = "T")
+        Select Case e.Node.Tag
+            Case "I"
+                picPreview.Image = Nothing
+                picPreview.Tag = "NOUPDATE"
+                LoadImage(parm)
+                Dim needed As Size = MakeParameterObject(parm).ImageSize(CurrentBookSize.Width, CurrentBookSize.Height)
+                lblHeightWidth.Text = "Width " & needed.Width & " x Height " & needed.Height
+            Case "R"
+                rtbPreview.Clear()
+                LoadRichtext(parm)
+            Case "C"
+                GetCharValue(parm)
+            Case "W"
+                GetNumber(parm)
+            Case "Y"
+                GetFont(parm)
+            Case "X"
+                GetColor(parm)
+            Case "T"
+                GetText(parm)
+        End Select
+    End Sub
+
+    'Save the primary data and the value of the selected parameter
+    Private Sub butSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            If IsFinalized = True Then
+                MsgBox("This book cannot be edited", MsgBoxStyle.Critical)
+                Return
+            End If
+            cm.Parameters.Clear()
+            cm.Parameters.AddWithValue("TITLE", txtTitle.Text)
+            cm.Parameters.AddWithValue("SUBTITLE", txtSubTitle.Text)
+            cm.Parameters.AddWithValue("AUTHOR", txtAuthor.Text)
+            cm.Parameters.AddWithValue("PUBLISHDATE", Format(dtpPub.Value, "yyyy-MM-dd"))
+            cm.Parameters.AddWithValue("BOOKSIZE", CurrentBookSize.Width & "," & CurrentBookSize.Height)
+            cm.CommandText = "UPDATE PRIMARYDATA SET TITLE=?,SUBTITLE=?,AUTHOR=?,PUBLISHDATE=?,BOOKSIZE=?"
+            cm.ExecuteNonQuery()
+            lblBigTitle.Text = txtTitle.Text
+
+            If tvwParameters.SelectedNode Is Nothing Then Return
+            Dim column As String = "TEXTCONTENT"
+            Dim value As Object
+            Select Case tvwParameters.SelectedNode.Tag
+                Case "I"
+                    If picPreview.Tag = "NOUPDATE" Then Return
+                    column = "RICHCONTENT"
+                    value = File.ReadAllBytes(picPreview.Tag)
+                Case "R"
+                    column = "RICHCONTENT"
+                    value = CompressData(rtbPreview.Rtf)
+                Case "C"
+                    value = cboYesNo.Text
+                Case "W"
+                    If Not IsNumeric(TxtMargins.Text) Then Return
+                    value = TxtMargins.Text
+                Case "T"
+                    column = "BIGTEXTCONTENT"
+                    value = txtBackText.Text
+                Case Else
+                    Return
+            End Select
+            cm.Parameters.Clear()
+            cm.Parameters.AddWithValue("VALUE", value)
+            cm.Parameters.AddWithValue("PARM", tvwParameters.SelectedNode.Text)
+            cm.CommandText = "UPDATE PARAMETERS SET " & column & "=? WHERE PARM=?"
+            cm.ExecuteNonQuery()
+            picPreview.Tag = "NOUPDATE"
+        Catch ex As Exception
+            DE(ex)
+        End Try
+    End Sub
+
+    'The size must read width,height in whole numbers; anything else gives back the kept size
+    Private Sub txtKoobSize_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim wh = txtKoobSize.Text.Split(New Char() {","c})
+        Dim w, h As Integer
+        If wh.Length = 2 AndAlso Integer.TryParse(wh(0), Globalization.NumberStyles.None, Nothing, w) _
+        AndAlso Integer.TryParse(wh(1), Globalization.NumberStyles.None, Nothing, h) Then
+            CurrentBookSize = New Size(w, h)
+        End If
+        txtKoobSize.Text = CurrentBookSize.Width & "," & CurrentBookSize.Height
+    End Sub
+
+    'Clear the picture and the stored bytes of the selected image parameter
+    Private Sub ClearImageToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            If IsFinalized = True Then
+                MsgBox("This book cannot be edited", MsgBoxStyle.Critical)
+                Return
+            End If
+            If tvwParameters.SelectedNode Is Nothing OrElse tvwParameters.SelectedNode.Tag <> "I" Then Return
+            picPreview.Image = Nothing
+            picPreview.Tag = "NOUPDATE"
+            cm.Parameters.Clear()
+            cm.Parameters.AddWithValue("PARM", tvwParameters.SelectedNode.Text)
+            cm.CommandText = "UPDATE PARAMETERS SET RICHCONTENT=NULL WHERE PARM=?"
+            cm.ExecuteNonQuery()
+        Catch ex As Exception
+            DE(ex)
+        End Try
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Close()
+    End Sub
 
 End Class

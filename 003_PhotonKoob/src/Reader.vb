@@ -84,7 +84,7 @@ Partial Class Reader
         Else
             CurrentPageno = pno - 1
         End If
-        Showpage(PageType.Content)
+        Showpage(PageType.InnerPage)
     End Sub
     ''' <summary>
     ''' The wav files are looked for next to the executable. Any failure turns sound off instead of
@@ -241,19 +241,19 @@ Partial Class Reader
         SetLabels()
         ' After relayout, the panel for the current page type is brought back to the front.
         Select Case CurrentPage
-            Case PageType.Acknowledgments
+            Case PageType.Acknowledgements
                 pnlAckTOC.Show()
                 pnlAckTOC.BringToFront()
-            Case PageType.AboutKoob
-                pnlCover.Show()
-                pnlCover.BringToFront()
-            Case PageType.TOC
-                pnlCover.Show()
-                pnlCover.BringToFront()
             Case PageType.BackCover
                 pnlCover.Show()
                 pnlCover.BringToFront()
-            Case PageType.Content
+            Case PageType.BackInner
+                pnlCover.Show()
+                pnlCover.BringToFront()
+            Case PageType.FrontInner
+                pnlCover.Show()
+                pnlCover.BringToFront()
+            Case PageType.InnerPage
                 pnlMain.Show()
                 pnlMain.BringToFront()
         End Select
@@ -333,7 +333,7 @@ Partial Class Reader
         LoadChapters()
         ArrangeParameters()
 
-        Showpage(PageType.Cover)
+        Showpage(PageType.FrontCover)
         SetLabels()
 
     End Sub
@@ -380,9 +380,9 @@ Partial Class Reader
                     .Add(PrimaryData.Title, drRdr(0))
                     .Add(PrimaryData.SubTitle, drRdr(1))
                     .Add(PrimaryData.Author, drRdr(2))
-                    .Add(PrimaryData.Size, drRdr(3))
+                    .Add(PrimaryData.BookSize, drRdr(3))
                     .Add(PrimaryData.PublishDate, drRdr(4))
-                    .Add(PrimaryData.CreatedApp, drRdr(5))
+                    .Add(PrimaryData.CreatdApp, drRdr(5))
                     .Add(PrimaryData.DBVersion, drRdr(6))
                     .Add(PrimaryData.AppVersion, drRdr(7))
                 End With
@@ -420,10 +420,10 @@ Partial Class Reader
             lblTitle.Text = Primary(PrimaryData.Title)
             lblSubTitle.Text = Primary(PrimaryData.SubTitle)
             lblAuthor.Text = "by " & Primary(PrimaryData.Author)
-            lblPublished.Text = "Publish date: " & Format(CDate(Primary(PrimaryData.PublishDate)), "dd-MMM-yyyy") & ControlChars.Lf & " App: " & Primary(PrimaryData.CreatedApp)
+            lblPublished.Text = "Publish date: " & Format(CDate(Primary(PrimaryData.PublishDate)), "dd-MMM-yyyy") & ControlChars.Lf & " App: " & Primary(PrimaryData.CreatdApp)
             ' BOOKSIZE holds "width,height". Example: "800,600" sizes the form to 800×600, which
             ' also raises Resize.
-            Dim ta() As String = Primary(PrimaryData.Size).Split(",")
+            Dim ta() As String = Primary(PrimaryData.BookSize).Split(",")
             Size = New Size(ta(0), ta(1))
             Return True
         Catch ex As Exception
@@ -434,98 +434,102 @@ Partial Class Reader
     Private Sub ArrangeParameters()
         ' Every lookup assumes the key exists, which LoaDPrimary has checked for each parameter
         ' id.
-        pnlLeft.BackgroundImage = ParameterList(Parameters.LeftBackGroundImage).Value
-        If ParameterList(Parameters.LeftBackGroundImageTile).Value = "Y" Then
+        pnlLeft.BackgroundImage = ParameterList(Parameters.DESKLEFTIMAGE).Value
+        If ParameterList(Parameters.DESKLEFTTILE).Value = "Y" Then
             pnlLeft.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlLeft.BackgroundImageLayout = ImageLayout.None
         End If
-        pnlRight.BackgroundImage = ParameterList(Parameters.RightBackGroundImage).Value
-        If ParameterList(Parameters.RightBackGroundImageTile).Value = "Y" Then
+        pnlRight.BackgroundImage = ParameterList(Parameters.DESKRIGHTIMAGE).Value
+        If ParameterList(Parameters.DESKRIGHTTILE).Value = "Y" Then
             pnlRight.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlRight.BackgroundImageLayout = ImageLayout.None
         End If
-        pnlTopControls.BackgroundImage = ParameterList(Parameters.ControlsBackGroundImage).Value
-        If ParameterList(Parameters.ControlsBackGroundImageFlowVertically).Value = "Y" Then
+        pnlTopControls.BackgroundImage = ParameterList(Parameters.CONTROLSIMAGE).Value
+        If ParameterList(Parameters.CONTROLSTILE).Value = "Y" Then
             pnlTopControls.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlTopControls.BackgroundImageLayout = ImageLayout.None
         End If
 
-        pnlMiddle.BackgroundImage = ParameterList(Parameters.MiddleBackGroundImage).Value
+        pnlMiddle.BackgroundImage = ParameterList(Parameters.MIDBOOKIMAGE).Value
         pnlMiddle.BackgroundImageLayout = ImageLayout.Tile
 
-        pnlMiddleAck.BackgroundImage = ParameterList(Parameters.MiddleBackGroundImage).Value
+        pnlMiddleAck.BackgroundImage = ParameterList(Parameters.MIDBOOKIMAGE).Value
         pnlMiddleAck.BackgroundImageLayout = ImageLayout.Tile
 
 
         lblBackCoverDetails.Text = ParameterList(Parameters.BackCoverDetails).Value
 
-        pnlAckTOC.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlLeftStack.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlRightStack.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlLeftStack2.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlRightStack2.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        rtbAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        lstToc.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        rtbLeft.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        rtbRight.BackColor = ParameterList(Parameters.BackGroundColor).Value
+        pnlAckTOC.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlLeftStack.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlRightStack.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlLeftStack2.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlRightStack2.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        rtbAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        lstToc.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        rtbLeft.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        rtbRight.BackColor = ParameterList(Parameters.PAGECOLOR).Value
 
-        pnlLeftTop.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlBottomLeft.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlRightTop.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlRightBottom.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlAckTOC.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        lstToc.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
-        rtbAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
+        pnlLeftTop.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlBottomLeft.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlRightTop.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlRightBottom.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlAckTOC.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        lstToc.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+        rtbAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
 
-        pnlTopLeftAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlBottomLeftAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlTopRightAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
-        pnlBottomRightAck.BackColor = ParameterList(Parameters.BackGroundColor).Value
-
-
-        lblChapterNameLeft.Font = ParameterList(Parameters.ChapterNumberFont).Value
-        lblChapterNameLeft.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
-        lblChapterNameRight.Font = ParameterList(Parameters.ChapterNumberFont).Value
-        lblChapterNameRight.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
-
-        lblLefTPageno.Font = ParameterList(Parameters.PageNumberFont).Value
-        lblLefTPageno.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
-        lblRightPageNo.Font = ParameterList(Parameters.PageNumberFont).Value
-        lblRightPageNo.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
+        pnlTopLeftAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlBottomLeftAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlTopRightAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
+        pnlBottomRightAck.BackColor = ParameterList(Parameters.PAGECOLOR).Value
 
 
-        lblChapterNoLeft.Font = ParameterList(Parameters.ChapterNumberFont).Value
-        lblChapterNoLeft.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
-        lblChapterNoRight.Font = ParameterList(Parameters.ChapterNumberFont).Value
-        lblChapterNoRight.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
+        lblChapterNameLeft.Font = ParameterList(Parameters.HEADERFONT).Value
+        lblChapterNameLeft.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+        lblChapterNameRight.Font = ParameterList(Parameters.HEADERFONT).Value
+        lblChapterNameRight.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
 
-        lstToc.Font = ParameterList(Parameters.PageNumberFont).Value
+        lblLefTPageno.Font = ParameterList(Parameters.FOOTERFONT).Value
+        lblLefTPageno.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+        lblRightPageNo.Font = ParameterList(Parameters.FOOTERFONT).Value
+        lblRightPageNo.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+
+
+        lblChapterNoLeft.Font = ParameterList(Parameters.HEADERFONT).Value
+        lblChapterNoLeft.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+        lblChapterNoRight.Font = ParameterList(Parameters.HEADERFONT).Value
+        lblChapterNoRight.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+
+        lstToc.Font = ParameterList(Parameters.FOOTERFONT).Value
 
 
         ' This repeats the left and right layout from above. Being later, its Stretch fallback is
         ' the one that takes effect.
-        If ParameterList(Parameters.LeftBackGroundImageTile).Value = "Y" Then
+        If ParameterList(Parameters.DESKLEFTTILE).Value = "Y" Then
             pnlLeft.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlLeft.BackgroundImageLayout = ImageLayout.Stretch
         End If
-        If ParameterList(Parameters.RightBackGroundImageTile).Value = "Y" Then
+        If ParameterList(Parameters.DESKRIGHTTILE).Value = "Y" Then
             pnlRight.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlRight.BackgroundImageLayout = ImageLayout.Stretch
         End If
 
-        If ParameterList(Parameters.BottomLineTile).Value = "Y" Then
+        pnlLeftTop.BackgroundImage = ParameterList(Parameters.PAGETOPIMAGE).Value
+        pnlRightTop.BackgroundImage = ParameterList(Parameters.PAGETOPIMAGE).Value
+        pnlBottomLeft.BackgroundImage = ParameterList(Parameters.PAGEBOTTOMIMAGE).Value
+        pnlRightBottom.BackgroundImage = ParameterList(Parameters.PAGEBOTTOMIMAGE).Value
+        If ParameterList(Parameters.PAGEBOTTOMTILE).Value = "Y" Then
             pnlBottomLeft.BackgroundImageLayout = ImageLayout.Tile
             pnlRightBottom.BackgroundImageLayout = ImageLayout.Tile
         Else
             pnlBottomLeft.BackgroundImageLayout = ImageLayout.Stretch
             pnlRightBottom.BackgroundImageLayout = ImageLayout.Stretch
         End If
-        If ParameterList(Parameters.TopLineTile).Value = "Y" Then
+        If ParameterList(Parameters.PAGETOPTILE).Value = "Y" Then
             pnlLeftTop.BackgroundImageLayout = ImageLayout.Tile
             pnlRightTop.BackgroundImageLayout = ImageLayout.Tile
         Else
@@ -534,33 +538,33 @@ Partial Class Reader
         End If
 
         ' Labels are only shown here when the flag is "Y". They are not hidden when it is not.
-        If ParameterList(Parameters.ChapterNames).Value = "Y" Then
+        If ParameterList(Parameters.SHOWCHAPTER).Value = "Y" Then
             lblChapterNameLeft.Show()
             lblChapterNameRight.Show()
         End If
-        If ParameterList(Parameters.ChapterStartPageNo).Value = "Y" Then
+        If ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y" Then
             lblChapterNoLeft.Show()
             lblChapterNoRight.Show()
         End If
-        If ParameterList(Parameters.PageNumbers).Value = "Y" Then
+        If ParameterList(Parameters.SHOWPAGENO).Value = "Y" Then
             lblLefTPageno.Show()
             lblRightPageNo.Show()
         End If
-        lblExit.Image = ParameterList(Parameters.ButtonExit).Value
-        lblAbout.Image = ParameterList(Parameters.ButtonAbout).Value
-        lblMinimize.Image = ParameterList(Parameters.ButtonMinimize).Value
-        lblGoto.Image = ParameterList(Parameters.ButtonGoto).Value
-        lblChapter.Image = ParameterList(Parameters.ButtonChapter).Value
-        lblNext.Image = ParameterList(Parameters.ButtonNext).Value
-        lblBack.Image = ParameterList(Parameters.ButtonBack).Value
+        lblExit.Image = ParameterList(Parameters.EXITIMAGE).Value
+        lblAbout.Image = ParameterList(Parameters.ABOUTIMAGE).Value
+        lblMinimize.Image = ParameterList(Parameters.MINIMIZEIMAGE).Value
+        lblGoto.Image = ParameterList(Parameters.GOTOIMAGE).Value
+        lblChapter.Image = ParameterList(Parameters.CHAPTERSIMAGE).Value
+        lblNext.Image = ParameterList(Parameters.NEXTIMAGE).Value
+        lblBack.Image = ParameterList(Parameters.BACKIMAGE).Value
 
-        lblIndex.Image = ParameterList(Parameters.ButtonIndex).Value
-        lblBookmarks.Image = ParameterList(Parameters.ButtonBookmark).Value
-        lblPageBookmark.Image = ParameterList(Parameters.PageBookmark).Value
-        butShowshelf.Image = ParameterList(Parameters.ButtonBookshelf).Value
+        lblIndex.Image = ParameterList(Parameters.INDEXIMAGE).Value
+        lblBookmarks.Image = ParameterList(Parameters.BOOKMARKBUTTONIMAGE).Value
+        lblPageBookmark.Image = ParameterList(Parameters.BOOKMARKIMAGE).Value
+        butShowshelf.Image = ParameterList(Parameters.SHELFBUTTONIMAGE).Value
 
-        lblTableOfContents.Font = ParameterList(Parameters.ChapterNumberFont).Value
-        lblTableOfContents.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
+        lblTableOfContents.Font = ParameterList(Parameters.HEADERFONT).Value
+        lblTableOfContents.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
 
         rtbLeft.SelectionAlignment = TextAlign.Justify
         rtbRight.SelectionAlignment = TextAlign.Justify
@@ -568,16 +572,16 @@ Partial Class Reader
 
         ' The right page also takes the left-page margin here. RMargin below only feeds the right
         ' box's resize handler.
-        SetMArgin(MarginType.Left, rtbLeft.Handle, ParameterList(Parameters.LeftPageMarginFromLeft).Value)
-        SetMArgin(MarginType.Left, rtbRight.Handle, ParameterList(Parameters.LeftPageMarginFromLeft).Value)
+        SetMArgin(MarginType.Left, rtbLeft.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
+        SetMArgin(MarginType.Left, rtbRight.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
         SetMArgin(MarginType.Left, rtbAck.Handle, 15)
 
-        LMargin = ParameterList(Parameters.LeftPageMarginFromLeft).Value
-        RMargin = ParameterList(Parameters.RightPageMarginFromRight).Value
+        LMargin = ParameterList(Parameters.PAGEMARGINLEFT).Value
+        RMargin = ParameterList(Parameters.PAGEMARGINRIGHT).Value
         ' LinePen draws rules in the text colour. ErasePen draws in the background colour to paint
         ' a rule out.
-        LinePen = New Pen(CType(ParameterList(Parameters.TextForeGroundColor).Value, Color), 1)
-        ErasePen = New Pen(CType(ParameterList(Parameters.BackGroundColor).Value, Color), 1)
+        LinePen = New Pen(CType(ParameterList(Parameters.HEADERFOOTERCOLOR).Value, Color), 1)
+        ErasePen = New Pen(CType(ParameterList(Parameters.PAGECOLOR).Value, Color), 1)
     End Sub
     ''' <summary>
     ''' The one connection object is reused across books: it is closed if open and pointed at the
@@ -664,9 +668,9 @@ Partial Class Reader
             cmRdr.CommandText = "SELECT PAGEID FROM BOOKMARKS ORDER BY PAGEID"
             drRdr = cmRdr.ExecuteReader
             Do While drRdr.Read
-                If PageList.ContainsKey(drRdr(0)) Then
-                    PageList(drRdr(0)).BookMarked = True
-                End If
+                For Each bp As Page In PageList.Values
+                    If bp.PageID = drRdr(0) Then bp.BookMarked = True
+                Next
             Loop
             drRdr.Close()
 
@@ -696,8 +700,8 @@ Partial Class Reader
                     ' "3.2 Title".
                     subcount = 1
                     TL = New ListViewItem(p.ChapterNo & ". " & p.ChapterName)
-                    TL.Font = ParameterList(Parameters.ChapterNumberFont).Value
-                    TL.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
+                    TL.Font = ParameterList(Parameters.HEADERFONT).Value
+                    TL.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
                     ' The page number is stored as the subitem text. lstToc's click handler reads
                     ' it back from there.
                     TL.SubItems.Add(p.PageNo)
@@ -706,8 +710,8 @@ Partial Class Reader
                 If Not String.IsNullOrEmpty(p.Title) Then
                     For Each T In p.PagETitleCollection
                         LI = New ListViewItem("      " & p.ChapterNo & "." & subcount & " " & T)
-                        LI.Font = ParameterList(Parameters.PageNumberFont).Value
-                        LI.ForeColor = ParameterList(Parameters.TextForeGroundColor).Value
+                        LI.Font = ParameterList(Parameters.FOOTERFONT).Value
+                        LI.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
                         LI.SubItems.Add(p.PageNo)
                         lstToc.Items.Add(LI)
                         subcount += 1
@@ -932,13 +936,13 @@ Partial Class Reader
             LockWindowUpdate(Handle)
             ' The cover and the about page turn silently. Other pages play the three flip sounds
             ' in turn: 0, 1, 2, 0…
-            If ptype <> PageType.Cover And ptype <> PageType.AboutKoob AndAlso CanSound Then
+            If ptype <> PageType.FrontCover And ptype <> PageType.BackCover AndAlso CanSound Then
                 x(soundno).Play()
                 soundno += 1
                 If soundno >= 3 Then soundno = 0
             End If
             Select Case ptype
-                Case PageType.Cover
+                Case PageType.FrontCover
                     pnlMain.Hide()
                     pnlLeft.Hide()
                     pnlShelf.Hide()
@@ -949,13 +953,13 @@ Partial Class Reader
                     pnlCover.BringToFront()
                     pnlCover.BackgroundImage = ParameterList(Parameters.FrontCover).Value
                     pnlCover.BackgroundImageLayout = ImageLayout.Stretch
-                    If ParameterList(Parameters.CoverFrontText).Value = "Y" Then
-                        lblTitle.Font = ParameterList(Parameters.TitleFont).Value
-                        lblSubTitle.Font = ParameterList(Parameters.SubTitleFont).Value
-                        lblTitle.ForeColor = ParameterList(Parameters.TitleForeColor).Value
-                        lblSubTitle.ForeColor = ParameterList(Parameters.SubTitleForeColor).Value
-                        lblAuthor.Font = ParameterList(Parameters.SubTitleFont).Value
-                        lblAuthor.ForeColor = ParameterList(Parameters.SubTitleForeColor).Value
+                    If ParameterList(Parameters.SHOWTITLESOUTER).Value = "Y" Then
+                        lblTitle.Font = ParameterList(Parameters.COVERTITLEFONT).Value
+                        lblSubTitle.Font = ParameterList(Parameters.COVERSUBTITLEFONT).Value
+                        lblTitle.ForeColor = ParameterList(Parameters.COVERTITLECOLOR).Value
+                        lblSubTitle.ForeColor = ParameterList(Parameters.COVERSUBTITLECOLOR).Value
+                        lblAuthor.Font = ParameterList(Parameters.COVERSUBTITLEFONT).Value
+                        lblAuthor.ForeColor = ParameterList(Parameters.COVERSUBTITLECOLOR).Value
                         lblTitle.Show()
                         lblSubTitle.Show()
                         lblAuthor.Show()
@@ -965,7 +969,7 @@ Partial Class Reader
                         lblAuthor.Hide()
                     End If
                     pnlCover.Show()
-                Case PageType.BackCover
+                Case PageType.FrontInner
                     pnlMain.Hide()
                     pnlShelf.Hide()
                     pnlAckTOC.Hide()
@@ -974,15 +978,15 @@ Partial Class Reader
                     lblBackCoverDetails.Hide()
                     pnlCover.Dock = DockStyle.Fill
                     pnlCover.BringToFront()
-                    pnlCover.BackgroundImage = ParameterList(Parameters.BackCover).Value
+                    pnlCover.BackgroundImage = ParameterList(Parameters.FRONTINNER).Value
                     pnlCover.BackgroundImageLayout = ImageLayout.Stretch
-                    If ParameterList(Parameters.CoverBackText).Value = "Y" Then
-                        lblTitle.Font = ParameterList(Parameters.BackTitleFont).Value
-                        lblSubTitle.Font = ParameterList(Parameters.BackSubTitleFont).Value
-                        lblTitle.ForeColor = ParameterList(Parameters.BackTitleForeColor).Value
-                        lblSubTitle.ForeColor = ParameterList(Parameters.BackSubTitleForeColor).Value
-                        lblAuthor.Font = ParameterList(Parameters.BackSubTitleFont).Value
-                        lblAuthor.ForeColor = ParameterList(Parameters.BackSubTitleForeColor).Value
+                    If ParameterList(Parameters.SHOWTITLESINNER).Value = "Y" Then
+                        lblTitle.Font = ParameterList(Parameters.INNERCOVERTITLEFONT).Value
+                        lblSubTitle.Font = ParameterList(Parameters.INNERCOVERSUBTITLEFONT).Value
+                        lblTitle.ForeColor = ParameterList(Parameters.INNERCOVERTITLECOLOR).Value
+                        lblSubTitle.ForeColor = ParameterList(Parameters.INNERCOVERSUBTITLECOLOR).Value
+                        lblAuthor.Font = ParameterList(Parameters.INNERCOVERSUBTITLEFONT).Value
+                        lblAuthor.ForeColor = ParameterList(Parameters.INNERCOVERSUBTITLECOLOR).Value
                         lblTitle.Text = Primary(PrimaryData.Title)
                         lblSubTitle.Text = Primary(PrimaryData.SubTitle)
                         lblAuthor.Text = "by " & Primary(PrimaryData.Author)
@@ -996,7 +1000,7 @@ Partial Class Reader
                     End If
                     pnlCover.Show()
                     lblPublished.Show()
-                Case PageType.Acknowledgments
+                Case PageType.Acknowledgements
                     pnlMain.Hide()
                     pnlShelf.Hide()
                     pnlLeft.Show()
@@ -1012,7 +1016,7 @@ Partial Class Reader
                     End If
                     lstToc.Show()
                     pnlAckTOC.Show()
-                Case PageType.Content
+                Case PageType.InnerPage
                     ' Lays out the panels for the current size before the page text is loaded into
                     ' them.
                     Form1_Resize(Nothing, Nothing)
@@ -1031,7 +1035,7 @@ Partial Class Reader
                     SetDynamicContent()
                     lblPageBookmark.BringToFront()
                     pnlMain.Show()
-                Case PageType.TOC
+                Case PageType.BackInner
                     pnlShelf.Hide()
                     pnlMain.Hide()
                     pnlLeft.Show()
@@ -1043,12 +1047,12 @@ Partial Class Reader
                     lblPublished.Hide()
                     pnlCover.Dock = DockStyle.Fill
                     pnlCover.BringToFront()
-                    pnlCover.BackgroundImage = ParameterList(Parameters.TOCPAGE).Value
+                    pnlCover.BackgroundImage = ParameterList(Parameters.BACKINNER).Value
                     pnlCover.BackgroundImageLayout = ImageLayout.Stretch
                     pnlCover.BringToFront()
                     pnlCover.Show()
                     pnlAckTOC.Hide()
-                Case PageType.AboutKoob
+                Case PageType.BackCover
                     pnlShelf.Hide()
                     pnlMain.Hide()
                     pnlRight.Hide()
@@ -1061,11 +1065,11 @@ Partial Class Reader
                     pnlCover.Dock = DockStyle.Fill
                     pnlCover.BringToFront()
                     pnlAckTOC.Hide()
-                    pnlCover.BackgroundImage = ParameterList(Parameters.LEFTBACK).Value
+                    pnlCover.BackgroundImage = ParameterList(Parameters.BACKCOVER).Value
                     pnlCover.BackgroundImageLayout = ImageLayout.Stretch
-                    If ParameterList(Parameters.backcoverdetails2).Value = "Y" Then
-                        lblBackCoverDetails.Font = ParameterList(Parameters.BackCoverDetailsFont).Value
-                        lblBackCoverDetails.ForeColor = ParameterList(Parameters.BackCoverDetailsForeColor).Value
+                    If ParameterList(Parameters.SHOWBACKCOVERDETAILS).Value = "Y" Then
+                        lblBackCoverDetails.Font = ParameterList(Parameters.BACKCOVERDETAILFONT).Value
+                        lblBackCoverDetails.ForeColor = ParameterList(Parameters.BACKCOVERDETAILCOLOR).Value
                         lblBackCoverDetails.Show()
                     End If
                     pnlCover.Show()
@@ -1137,7 +1141,7 @@ Partial Class Reader
             lblLefTPageno.Text = P1.PageNo
             ' On the first page of a chapter, the running header is hidden. The DontDraw flags
             ' tell the top panel paint handlers to skip or erase the rule under the header.
-            If ParameterList(Parameters.ChapterNames).Value = "Y" Or ParameterList(Parameters.ChapterStartPageNo).Value = "Y" Then
+            If ParameterList(Parameters.SHOWCHAPTER).Value = "Y" Or ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y" Then
                 If P1.ChapterStart Then
                     lblChapterNameLeft.Hide()
                     lblChapterNoLeft.Hide()
@@ -1169,62 +1173,62 @@ Partial Class Reader
         ' Next runs the cycle Cover, BackCover, Acknowledgments, content spreads, TOC, AboutKoob
         ' and back to Cover. Back runs the same cycle in reverse.
         Select Case CurrentPage
-            Case PageType.Cover
-                Showpage(PageType.BackCover)
-            Case PageType.BackCover
-                Showpage(PageType.Acknowledgments)
-            Case PageType.Acknowledgments
+            Case PageType.FrontCover
+                Showpage(PageType.FrontInner)
+            Case PageType.FrontInner
+                Showpage(PageType.Acknowledgements)
+            Case PageType.Acknowledgements
                 If PageList.Count >= 1 Then
                     CurrentPageno = 1
-                    Showpage(PageType.Content)
+                    Showpage(PageType.InnerPage)
                 Else
-                    Showpage(PageType.TOC)
+                    Showpage(PageType.BackInner)
                 End If
-            Case PageType.Content
+            Case PageType.InnerPage
                 ' Moves on only while a page exists beyond the right page of this spread. Example:
                 ' with 6 pages and left page 3, 6 > 4 goes to 5. At left page 5, 6 > 6 is false,
                 ' so the TOC page follows.
                 If PageList.Count > (CurrentPageno + 1) Then
                     CurrentPageno += 2
-                    Showpage(PageType.Content)
+                    Showpage(PageType.InnerPage)
                 Else
-                    Showpage(PageType.TOC)
+                    Showpage(PageType.BackInner)
                 End If
-            Case PageType.AboutKoob
-                Showpage(PageType.Cover)
-            Case PageType.TOC
-                Showpage(PageType.AboutKoob)
+            Case PageType.BackCover
+                Showpage(PageType.FrontCover)
+            Case PageType.BackInner
+                Showpage(PageType.BackCover)
         End Select
     End Sub
     Private Sub lblBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBack.Click
         Select Case CurrentPage
-            Case PageType.Cover
-                Showpage(PageType.AboutKoob)
-            Case PageType.BackCover
-                Showpage(PageType.Cover)
-            Case PageType.Acknowledgments
+            Case PageType.FrontCover
                 Showpage(PageType.BackCover)
-            Case PageType.Content
+            Case PageType.FrontInner
+                Showpage(PageType.FrontCover)
+            Case PageType.Acknowledgements
+                Showpage(PageType.FrontInner)
+            Case PageType.InnerPage
                 If CurrentPageno <= 2 Then
-                    Showpage(PageType.Acknowledgments)
+                    Showpage(PageType.Acknowledgements)
                 Else
                     ' When the current left page is past the end of the list, Back does nothing.
                     If CurrentPageno > PageList.Count Then
                     Else
                         CurrentPageno -= 2
-                        Showpage(PageType.Content)
+                        Showpage(PageType.InnerPage)
                     End If
                 End If
-            Case PageType.AboutKoob
-                Showpage(PageType.TOC)
-            Case PageType.TOC
+            Case PageType.BackCover
+                Showpage(PageType.BackInner)
+            Case PageType.BackInner
                 If PageList.Count = 0 Then
-                    Showpage(PageType.Acknowledgments)
+                    Showpage(PageType.Acknowledgements)
                 Else
                     ' The padding page keeps the count even, so Count - 1 is the odd left page of
                     ' the last spread. Example: 6 pages give a last spread starting at 5.
                     CurrentPageno = PageList.Count - 1
-                    Showpage(PageType.Content)
+                    Showpage(PageType.InnerPage)
                 End If
         End Select
     End Sub
@@ -1262,14 +1266,14 @@ Partial Class Reader
 
     Private Sub pnlBottomLeft_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlBottomLeft.Paint
         If IsInitialized = False Then Return
-        If ParameterList(Parameters.LinesNearNumbers).Value = "Y" Then
+        If ParameterList(Parameters.DRAWBOTTOMLINE).Value = "Y" Then
             e.Graphics.DrawLine(LinePen, 10, 2, pnlBottomLeft.Width - 10, 2)
         End If
         e.Graphics.DrawLine(LinePen, 0, pnlBottomLeft.Height - 1, pnlBottomLeft.Width, pnlBottomLeft.Height - 1)
     End Sub
     Private Sub pnlRightBottom_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlRightBottom.Paint
         If IsInitialized = False Then Return
-        If ParameterList(Parameters.LinesNearNumbers).Value = "Y" Then
+        If ParameterList(Parameters.DRAWBOTTOMLINE).Value = "Y" Then
             e.Graphics.DrawLine(LinePen, 10, 2, pnlRightBottom.Width - 10, 2)
         End If
         e.Graphics.DrawLine(LinePen, 0, pnlRightBottom.Height - 1, pnlRightBottom.Width, pnlRightBottom.Height - 1)
@@ -1278,7 +1282,7 @@ Partial Class Reader
     Private DontDrawRight As Boolean
     Private Sub pnlLeftTop_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlLeftTop.Paint
         If IsInitialized = False Then Return
-        If ParameterList(Parameters.LinesNearChapterText).Value = "Y" Then
+        If ParameterList(Parameters.DRAWTOPLINE).Value = "Y" Then
             If DontDrawLeft = True Then
                 ' Drawing with ErasePen, the background colour, paints over a rule left from the
                 ' previous spread.
@@ -1290,7 +1294,7 @@ Partial Class Reader
     End Sub
     Private Sub pnlRightTop_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlRightTop.Paint
         If IsInitialized = False Then Return
-        If ParameterList(Parameters.LinesNearChapterText).Value = "Y" Then
+        If ParameterList(Parameters.DRAWTOPLINE).Value = "Y" Then
             If DontDrawRight = True Then Return
             e.Graphics.DrawLine(LinePen, 10, pnlRightTop.Height - 2, pnlRightTop.Width - 10, pnlRightTop.Height - 2)
         End If
@@ -1311,13 +1315,12 @@ Partial Class Reader
     End Sub
 
     Private Sub lblChapter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblChapter.Click
-        Showpage(PageType.Acknowledgments)
+        Showpage(PageType.Acknowledgements)
     End Sub
     Private Sub lblGoto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGoto.Click
         Dim GF As New GotoForm(Me)
         If GF.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            CurrentPageno = GF.txtGoto.Text
-            Showpage(PageType.Content)
+            GotoPage(GF.txtGoto.Text)
         End If
     End Sub
     ''' <summary>
@@ -1334,7 +1337,7 @@ Partial Class Reader
             Else
                 CurrentPageno = (tpageno - 1)
             End If
-            Showpage(PageType.Content)
+            Showpage(PageType.InnerPage)
         Catch ex As Exception
             DE(ex)
         End Try
@@ -1385,7 +1388,7 @@ Partial Class Reader
     Private Sub pnlTopRightAck_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlTopRightAck.Paint
         If IsInitialized = False Then Return
         ' A rule across the middle half of the header. Example: width 333 runs from 83 to 249.
-        Dim TP As New Pen(CType(ParameterList(Parameters.TextForeGroundColor).Value, Color), 2)
+        Dim TP As New Pen(CType(ParameterList(Parameters.HEADERFOOTERCOLOR).Value, Color), 2)
         e.Graphics.DrawLine(TP, CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2, 3 * CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2)
     End Sub
     Private Sub lblAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAbout.Click
