@@ -1,0 +1,270 @@
+Public Class MainFormTests
+    ''' <summary>
+    ''' The editor on a koobs folder of its own, holding the given books made from the template.
+    ''' </summary>
+    Private Shared Function Open(ByVal ParamArray names() As String) As MainForm
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath, "koobtests", Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        For Each n In names
+            IO.File.Copy(MakeBook(""), IO.Path.Combine(folder, n & ".koob"))
+        Next
+        SaveSetting("Koober", "Settings", "KOOBDIR", folder)
+        Dim mf As New MainForm
+        mf.Show()
+        Application.DoEvents()
+        Return mf
+    End Function
+
+    Private Shared Function OpenBook(ByVal name As String) As MainForm
+        Dim mf = Open(name)
+        mf.tvwMain.SelectedNode = mf.tvwMain.Nodes(name)
+        Return mf
+    End Function
+
+    Private Shared Function Book(ByVal mf As MainForm) As String
+        Return mf.tvwMain.SelectedNode.Tag
+    End Function
+
+    ''' <summary>The controls inside c, at any depth.</summary>
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
+    End Function
+
+    ''' <summary>Types a path into a file dialog and presses its button that reads label.</summary>
+    Private Shared Sub Choose(ByVal f As Form, ByVal label As String, Optional ByVal path As String = Nothing)
+        If path IsNot Nothing Then All(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+        All(f).OfType(Of Button).First(Function(b) b.Text = label).PerformClick()
+    End Sub
+
+    Private Shared Sub Validated(ByVal c As Control)
+        c.GetType.GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Sub SelectParameter(ByVal mf As MainForm, ByVal parm As String)
+        mf.tvwParameters.SelectedNode = mf.tvwParameters.Nodes(parm)
+    End Sub
+
+    Private Shared Function Parm(ByVal mf As MainForm, ByVal column As String, ByVal name As String) As Object
+        Return Query(Book(mf), "SELECT " & column & " FROM PARAMETERS WHERE PARM=@p0", name)
+    End Function
+
+    <Fact>
+    Public Sub ListsTheKoobsFolderWithEditingDisabled()
+        Using mf = Open()
+            Assert.False(mf.tabMain.Enabled)
+            Assert.False(mf.butSave.Enabled Or mf.butFinalize.Enabled Or mf.butUnlock.Enabled)
+        End Using
+        Using mf = Open("alpha", "beta")
+            Assert.Equal({"alpha", "beta"}, mf.tvwMain.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).OrderBy(Function(t) t))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewKoobIsMadeFromTheTemplateListedAndOpened()
+        Using mf = Open()
+            Dim fresh = IO.Path.Combine(CURRENTKOOBDIR, "fresh.koob")
+            Answering(Sub() mf.NewKoobToolStripMenuItem.PerformClick(), Sub(f) Choose(f, "Save", fresh))
+            Assert.True(IO.File.Exists(fresh))
+            Assert.Equal("fresh", mf.tvwMain.SelectedNode.Text)
+            Assert.True(mf.tabMain.Enabled)
+            Assert.Equal("Untitled", mf.txtTitle.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrimaryDataIsSavedAndComesBack()
+        Using mf = OpenBook("tale")
+            Assert.Equal({"Untitled", "800,600", "Untitled"}, {mf.txtTitle.Text, mf.txtKoobSize.Text, mf.lblBigTitle.Text})
+            Assert.Equal(ParameterCount, mf.tvwParameters.Nodes.Count)
+            mf.txtTitle.Text = "Sea Tales"
+            mf.txtSubTitle.Text = "Short stories"
+            mf.txtAuthor.Text = "Ann Lee"
+            mf.dtpPub.Value = New Date(2025, 3, 4)
+            mf.txtKoobSize.Text = "640,480"
+            Validated(mf.txtKoobSize)
+            mf.butSave.PerformClick()
+            mf.tvwMain.SelectedNode = Nothing
+            mf.tvwMain.SelectedNode = mf.tvwMain.Nodes("tale")
+            Assert.Equal({"Sea Tales", "Short stories", "Ann Lee", "640,480"}, {mf.txtTitle.Text, mf.txtSubTitle.Text, mf.txtAuthor.Text, mf.txtKoobSize.Text})
+            Assert.Equal(New Date(2025, 3, 4), mf.dtpPub.Value.Date)
+            Assert.Equal("2025-03-04", Query(Book(mf), "SELECT PUBLISHDATE FROM PRIMARYDATA"))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("1024,768", "1024,768")>
+    <InlineData("1024x768", "800,600")>
+    <InlineData("1024,768,1", "800,600")>
+    <InlineData("-5,768", "800,600")>
+    <InlineData("wide,768", "800,600")>
+    Public Sub SizeMustBeWidthCommaHeightInWholeNumbers(ByVal typed As String, ByVal kept As String)
+        Using mf = OpenBook("tale")
+            mf.txtKoobSize.Text = typed
+            Validated(mf.txtKoobSize)
+            mf.butSave.PerformClick()
+            Assert.Equal(kept, mf.txtKoobSize.Text)
+            Assert.Equal(kept, Query(Book(mf), "SELECT BOOKSIZE FROM PRIMARYDATA"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EachParameterShowsTheIconAndValueControlOfItsKind()
+        Using mf = OpenBook("tale")
+            mf.tabMain.SelectedTab = mf.tbpParameters
+            For Each n As TreeNode In mf.tvwParameters.Nodes
+                Dim kind = MakeParameterObject(n.Text).ParameterDataType
+                Dim icon = {"imagetype.ico", "richtext.ico", "yesno.ico", "bigtext.ico", "numeric.ico", "font.ico", "color.ico"}(kind)
+                Assert.Equal(icon, n.ImageKey)
+                mf.tvwParameters.SelectedNode = n
+                Dim shown = {mf.pnlPic, mf.rtbPreview, mf.cboYesNo, mf.txtBackText, mf.TxtMargins, mf.butFont, mf.butColor}
+                Assert.Equal({CInt(kind)}, Enumerable.Range(0, 7).Where(Function(i) shown(i).Visible))
+            Next
+            SelectParameter(mf, "PAGEMARGINLEFT")
+            Assert.Equal("30", mf.TxtMargins.Text)
+            SelectParameter(mf, "PAGETOPIMAGE")
+            Assert.Equal("Width 338 x Height 60", mf.lblHeightWidth.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ParameterValuesAreSaved()
+        Using mf = OpenBook("tale")
+            mf.tabMain.SelectedTab = mf.tbpParameters
+            Dim png = IO.Path.Combine(IO.Path.GetDirectoryName(Book(mf)), "cover.png")
+            Using bmp As New Bitmap(30, 20)
+                bmp.Save(png, Imaging.ImageFormat.Png)
+            End Using
+            SelectParameter(mf, "FRONTCOVER")
+            Answering(Sub() Click(mf.picPreview), Sub(f) Choose(f, "Open", png))
+            mf.butSave.PerformClick()
+            Assert.Equal(IO.File.ReadAllBytes(png), Parm(mf, "RICHCONTENT", "FRONTCOVER"))
+            mf.ClearImageToolStripMenuItem.PerformClick()
+            Assert.Null(mf.picPreview.Image)
+            Assert.IsType(Of DBNull)(Parm(mf, "RICHCONTENT", "FRONTCOVER"))
+
+            SelectParameter(mf, "SHOWPAGENO")
+            mf.cboYesNo.Text = "N"
+            mf.butSave.PerformClick()
+            SelectParameter(mf, "PAGEMARGINRIGHT")
+            mf.TxtMargins.Text = "45"
+            mf.butSave.PerformClick()
+            SelectParameter(mf, "BACKCOVERDETAILS")
+            mf.txtBackText.Text = "About the sea"
+            mf.butSave.PerformClick()
+            Assert.Equal({"N", "45", "About the sea"}, {Parm(mf, "TEXTCONTENT", "SHOWPAGENO"), Parm(mf, "TEXTCONTENT", "PAGEMARGINRIGHT"), Parm(mf, "BIGTEXTCONTENT", "BACKCOVERDETAILS")})
+
+            SelectParameter(mf, "ACKNOWLEDGEMENTS")
+            mf.rtbPreview.Text = "With thanks"
+            mf.butSave.PerformClick()
+            mf.rtbPreview.Clear()
+            SelectParameter(mf, "SHOWPAGENO")
+            SelectParameter(mf, "ACKNOWLEDGEMENTS")
+            Assert.Equal("With thanks", mf.rtbPreview.Text.Trim)
+
+            SelectParameter(mf, "HEADERFONT")
+            mf.butFont.Text = "Name=DejaVu Sans;Size=14;Style=Bold"
+            Answering(Sub() mf.butFont.PerformClick(), Sub(f) Choose(f, "OK"))
+            Assert.Equal("Name=DejaVu Sans;Size=14;Style=Bold", Parm(mf, "TEXTCONTENT", "HEADERFONT"))
+            SelectParameter(mf, "PAGECOLOR")
+            mf.butColor.BackColor = Color.FromArgb(10, 20, 30)
+            Answering(Sub() mf.butColor.PerformClick(), Sub(f) Choose(f, "OK"))
+            Assert.Equal("10,20,30", Parm(mf, "TEXTCONTENT", "PAGECOLOR"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChaptersAndPagesAreAddedModifiedAndDeleted()
+        Using mf = OpenBook("tale")
+            mf.tabMain.SelectedTab = mf.tbpChapters
+            mf.txtChapterno.Text = "1"
+            mf.butAddChap.PerformClick()
+            Assert.Equal(0, mf.tvwChapters.Nodes.Count)
+            mf.txtChapterName.Text = "Intro"
+            mf.butAddChap.PerformClick()
+            mf.txtChapterName.Text = "Middle"
+            mf.butAddChap.PerformClick()
+            Assert.Equal({"[1] Intro", "[2] Middle"}, mf.tvwChapters.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(1)
+            mf.txtChapterName.Text = "Ending"
+            mf.butModifyChapter.PerformClick()
+            Assert.Equal("[2] Ending", mf.tvwChapters.Nodes(1).Text)
+
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0)
+            mf.txtPageno.Text = "1"
+            mf.butAddPage.PerformClick()
+            mf.butAddPage.PerformClick()
+            Assert.Equal({"Page-1", "Page-2"}, mf.tvwChapters.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(0)
+            mf.txtPageTitle.Text = "Welcome"
+            mf.txtTags.Text = "sea,ship"
+            mf.rtbContent.Text = "It was a calm day."
+            mf.butModifyPage.PerformClick()
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(1)
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(0)
+            Assert.Equal({"Welcome", "sea,ship", "It was a calm day."}, {mf.txtPageTitle.Text, mf.txtTags.Text, mf.rtbContent.Text.Trim})
+
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(1)
+            mf.butDeletePage.PerformClick()
+            Assert.Equal(1, mf.tvwChapters.Nodes(0).Nodes.Count)
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0)
+            Answering(Sub() mf.butDeleteChap.PerformClick())
+            Assert.Equal({"[2] Ending"}, mf.tvwChapters.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal(0L, Query(Book(mf), "SELECT COUNT(*) FROM PAGES"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinalizedBookRefusesEditsUntilUnlockedWithItsPassword()
+        Using mf = OpenBook("tale")
+            Dim typing = Function(pw As String) _
+                Sub(f As Form)
+                    CType(f, Password).txtPW.Text = pw
+                    CType(f, Password).OK_Button.PerformClick()
+                End Sub
+            mf.tabMain.SelectedTab = mf.tbpChapters
+            mf.txtChapterno.Text = "1"
+            mf.txtChapterName.Text = "Intro"
+            mf.butAddChap.PerformClick()
+            mf.tabMain.SelectedTab = mf.tbpPrimary
+            Answering(Sub() mf.butFinalize.PerformClick(), typing("secret"))
+            Assert.True(mf.butUnlock.Visible And Not mf.butFinalize.Visible)
+            Assert.NotEqual("secret", Query(Book(mf), "SELECT PASSWORD FROM PRIMARYDATA"))
+
+            mf.tvwMain.SelectedNode = Nothing
+            mf.tvwMain.SelectedNode = mf.tvwMain.Nodes("tale")
+            mf.tabMain.SelectedTab = mf.tbpParameters
+            SelectParameter(mf, "FRONTCOVER")
+            For Each edit In New Object() {mf.butSave, mf.ClearImageToolStripMenuItem}
+                Assert.Equal({"This book cannot be edited"}, Answering(Sub() edit.PerformClick()))
+            Next
+            mf.tabMain.SelectedTab = mf.tbpChapters
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0)
+            For Each edit In New Button() {mf.butAddChap, mf.butModifyChapter, mf.butDeleteChap, mf.butAddPage}
+                Assert.Equal({"This book cannot be edited"}, Answering(Sub() edit.PerformClick()))
+            Next
+            mf.tabMain.SelectedTab = mf.tbpPrimary
+
+            Assert.Equal({"Password is wrong"}, Answering(Sub() mf.butUnlock.PerformClick(), typing("guess")))
+            Assert.Empty(Answering(Sub() mf.butUnlock.PerformClick(), typing("secret")))
+            Assert.True(mf.butFinalize.Visible And Not mf.butUnlock.Visible)
+            Assert.IsType(Of DBNull)(Query(Book(mf), "SELECT PASSWORD FROM PRIMARYDATA"))
+            Assert.Empty(Answering(Sub() mf.butSave.PerformClick()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheProgramAndExitCloses()
+        Dim mf = Open()
+        Dim name As String = Nothing
+        Answering(Sub() mf.AboutToolStripMenuItem.PerformClick(),
+                  Sub(f)
+                      name = CType(f, AboutBox1).lblAppName.Text
+                      f.Close()
+                  End Sub)
+        Assert.Equal("Koober", name)
+        mf.ExitToolStripMenuItem.PerformClick()
+        Assert.True(mf.IsDisposed)
+    End Sub
+End Class
