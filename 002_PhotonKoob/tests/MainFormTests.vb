@@ -72,10 +72,21 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub OpenKoobFillsPrimaryDataParametersAndChapters()
+        Using mf = Open()
+            Dim hills = MakeBook("UPDATE PRIMARYDATA SET TITLE='Hills';INSERT INTO CHAPTERS(ID,CHAPTERNO,NAME) VALUES(3,1,'Intro')")
+            Answering(Sub() mf.OpenKoobToolStripMenuItem.PerformClick(), Sub(f) Choose(f, "Open", hills))
+            Assert.True(mf.tabMain.Enabled)
+            Assert.Equal("Hills", mf.txtTitle.Text)
+            Assert.Equal(ParameterCount, mf.tvwParameters.Nodes.Count)
+            Assert.Equal("[1] Intro", mf.tvwChapters.Nodes(0).Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PrimaryDataIsSavedAndComesBack()
         Using mf = OpenBook("tale")
             Assert.Equal({"Untitled", "800,600", "Untitled"}, {mf.txtTitle.Text, mf.txtKoobSize.Text, mf.lblBigTitle.Text})
-            Assert.Equal(ParameterCount, mf.tvwParameters.Nodes.Count)
             mf.txtTitle.Text = "Sea Tales"
             mf.txtSubTitle.Text = "Short stories"
             mf.txtAuthor.Text = "Ann Lee"

@@ -30,6 +30,16 @@ Public Class ReaderTests
         End Using
     End Function
 
+    ''' <summary>Page content compressed as the editor stores it: the whole gzip buffer.</summary>
+    Private Shared Function Gzip(ByVal text As String) As Byte()
+        Using ms As New IO.MemoryStream
+            Using gz As New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Compress), sw As New IO.StreamWriter(gz)
+                sw.Write(text)
+            End Using
+            Return ms.GetBuffer
+        End Using
+    End Function
+
     Private Shared Function Shown(ByVal rd As Reader) As String
         Dim page As PageType = Field(rd, "CurrentPage")
         Return If(page = PageType.InnerPage, page.ToString & Field(rd, "CurrentPageno"), page.ToString)
@@ -111,7 +121,7 @@ Public Class ReaderTests
 
     <Fact>
     Public Sub SpreadsShowTheirPagesAndPadAnOddCount()
-        Using rd = Open(MakeBook(Tales))
+        Using rd = Open(MakeBook(Tales & ";UPDATE PAGES SET CONTENT=@p0 WHERE ID=12", Gzip("{\rtf1 two}")))
             rd.GotoPage(2)
             Assert.Equal({"1", "2", "one", "two", "Intro"}, {rd.lblLefTPageno.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameRight.Text})
             rd.GotoPage(3)
