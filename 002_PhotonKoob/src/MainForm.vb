@@ -71,11 +71,9 @@ Partial Class MainForm
 
             'Set the justify alignment for the textboxes
             rtbContent.SelectionAlignment = TextAlign.Justify
-            rtbPreview.SelectionAlignment = TextAlign.Justify
 
             'Set the left margina as 20 pixels. right margin will be set at runtime when resize
             SetMArgin(MarginType.Left, rtbContent.Handle, 20)
-            SetMArgin(MarginType.Left, rtbPreview.Handle, 20)
         Catch ex As Exception
             DE(ex)
         End Try
@@ -119,6 +117,7 @@ Partial Class MainForm
 
 
                 If Not dr.IsDBNull(0) Then
+                    Directory.CreateDirectory(Path.GetDirectoryName(TEMP_IMAGELOC))
                     Dim sw As New StreamWriter(TEMP_IMAGELOC)
                     Dim bw As New BinaryWriter(sw.BaseStream)
                     bw.Write(b)
@@ -377,6 +376,7 @@ Partial Class MainForm
                 n.Tag = dr(2)
             End While
             dr.Close()
+            LoadPages()
 
             If Not id = -1 Then
                 tvwChapters.SelectedNode = tvwChapters.Nodes(CStr(id))
@@ -384,7 +384,6 @@ Partial Class MainForm
 
             End If
 
-            LoadPages(id)
         Catch ex As Exception
             DE(ex)
         End Try
@@ -581,7 +580,6 @@ Partial Class MainForm
             cm.CommandText = "DELETE FROM CHAPTERS WHERE ID=" & tvwChapters.SelectedNode.Tag
             cm.ExecuteNonQuery()
             LoadChapters()
-            LoadPages()
         Catch ex As Exception
             DE(ex)
         End Try
@@ -985,6 +983,9 @@ Partial Class MainForm
                 lblHeightWidth.Text = "Width " & needed.Width & " x Height " & needed.Height
             Case "R"
                 rtbPreview.Clear()
+                'Only now that it is shown in its tab page: its window, made while hidden, would stay out of sight
+                rtbPreview.SelectionAlignment = TextAlign.Justify
+                SetMArgin(MarginType.Left, rtbPreview.Handle, 20)
                 LoadRichtext(parm)
             Case "C"
                 GetCharValue(parm)
@@ -1006,6 +1007,7 @@ Partial Class MainForm
                 MsgBox("This book cannot be edited", MsgBoxStyle.Critical)
                 Return
             End If
+            txtKoobSize_Validated(Nothing, Nothing)
             cm.Parameters.Clear()
             cm.Parameters.AddWithValue("TITLE", txtTitle.Text)
             cm.Parameters.AddWithValue("SUBTITLE", txtSubTitle.Text)

@@ -15,8 +15,10 @@ Public Class MainFormTests
         Return mf
     End Function
 
-    Private Shared Function OpenBook(ByVal name As String) As MainForm
+    Private Shared Function OpenBook(ByVal name As String, Optional ByVal sql As String = "") As MainForm
         Dim mf = Open(name)
+        If sql <> "" Then Query(IO.Path.Combine(CURRENTKOOBDIR, name & ".koob"), sql)
+        mf.tvwMain.SelectedNode = Nothing
         mf.tvwMain.SelectedNode = mf.tvwMain.Nodes(name)
         Return mf
     End Function
@@ -92,7 +94,6 @@ Public Class MainFormTests
             mf.txtAuthor.Text = "Ann Lee"
             mf.dtpPub.Value = New Date(2025, 3, 4)
             mf.txtKoobSize.Text = "640,480"
-            Validated(mf.txtKoobSize)
             mf.butSave.PerformClick()
             mf.tvwMain.SelectedNode = Nothing
             mf.tvwMain.SelectedNode = mf.tvwMain.Nodes("tale")
@@ -142,6 +143,7 @@ Public Class MainFormTests
         Using mf = OpenBook("tale")
             mf.tabMain.SelectedTab = mf.tbpParameters
             Dim png = IO.Path.Combine(IO.Path.GetDirectoryName(Book(mf)), "cover.png")
+            TEMP_IMAGELOC = IO.Path.Combine(IO.Path.GetDirectoryName(png), "no temp folder yet", "temp1.png")
             Using bmp As New Bitmap(30, 20)
                 bmp.Save(png, Imaging.ImageFormat.Png)
             End Using
@@ -150,7 +152,7 @@ Public Class MainFormTests
             mf.butSave.PerformClick()
             Assert.Equal(IO.File.ReadAllBytes(png), Parm(mf, "RICHCONTENT", "FRONTCOVER"))
             SelectParameter(mf, "SHOWPAGENO")
-            SelectParameter(mf, "FRONTCOVER")
+            Assert.Empty(Answering(Sub() SelectParameter(mf, "FRONTCOVER")))
             Assert.Equal(New Size(30, 20), mf.picPreview.Image.Size)
             mf.ClearImageToolStripMenuItem.PerformClick()
             Assert.Null(mf.picPreview.Image)
@@ -167,14 +169,6 @@ Public Class MainFormTests
             mf.butSave.PerformClick()
             Assert.Equal({"N", "45", "About the sea"}, {Parm(mf, "TEXTCONTENT", "SHOWPAGENO"), Parm(mf, "TEXTCONTENT", "PAGEMARGINRIGHT"), Parm(mf, "BIGTEXTCONTENT", "BACKCOVERDETAILS")})
 
-            SelectParameter(mf, "ACKNOWLEDGEMENTS")
-            mf.rtbPreview.Text = "With thanks"
-            mf.butSave.PerformClick()
-            mf.rtbPreview.Clear()
-            SelectParameter(mf, "SHOWPAGENO")
-            SelectParameter(mf, "ACKNOWLEDGEMENTS")
-            Assert.Equal("With thanks", mf.rtbPreview.Text.Trim)
-
             SelectParameter(mf, "HEADERFONT")
             mf.butFont.Text = "Name=DejaVu Sans;Size=14;Style=Bold"
             Answering(Sub() mf.butFont.PerformClick(), Sub(f) Choose(f, "OK"))
@@ -183,6 +177,22 @@ Public Class MainFormTests
             mf.butColor.BackColor = Color.FromArgb(10, 20, 30)
             Answering(Sub() mf.butColor.PerformClick(), Sub(f) Choose(f, "OK"))
             Assert.Equal("10,20,30", Parm(mf, "TEXTCONTENT", "PAGECOLOR"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RichTextParameterIsShownInItsBoxAndSaved()
+        Using mf = OpenBook("tale")
+            mf.tabMain.SelectedTab = mf.tbpParameters
+            SelectParameter(mf, "ACKNOWLEDGEMENTS")
+            Dim box = mf.rtbPreview
+            Assert.True(box.Parent.RectangleToScreen(box.Bounds).Contains(box.PointToScreen(Point.Empty)))
+            box.Text = "With thanks"
+            mf.butSave.PerformClick()
+            box.Clear()
+            SelectParameter(mf, "SHOWPAGENO")
+            SelectParameter(mf, "ACKNOWLEDGEMENTS")
+            Assert.Equal("With thanks", box.Text.Trim)
         End Using
     End Sub
 
@@ -226,6 +236,24 @@ Public Class MainFormTests
             Answering(Sub() mf.butDeleteChap.PerformClick())
             Assert.Equal({"[2] Ending"}, mf.tvwChapters.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Assert.Equal(0L, Query(Book(mf), "SELECT COUNT(*) FROM PAGES"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChapterTreeShowsEachPageOnceAfterModifyAndDeleteChapter()
+        Using mf = OpenBook("tale", "INSERT INTO CHAPTERS(ID,CHAPTERNO,NAME) VALUES(1,1,'A'),(2,2,'B'),(3,3,'C');" &
+                            "INSERT INTO PAGES(CHAPTERID,CHAPTERPAGENO) VALUES(1,1),(1,2),(2,1),(2,2),(3,1),(3,2)")
+            mf.tabMain.SelectedTab = mf.tbpChapters
+            Dim pages = Function() mf.tvwChapters.Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes.Count)
+            mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(1)
+            mf.txtChapterno.Text = "2"
+            mf.txtChapterName.Text = "Bee"
+            mf.butModifyChapter.PerformClick()
+            Assert.Equal({2, 2, 2}, pages())
+            Assert.True(mf.tvwChapters.Nodes(1).IsSelected And mf.tvwChapters.Nodes(1).IsExpanded)
+            Answering(Sub() mf.butDeleteChap.PerformClick())
+            Assert.Equal({"[1] A", "[3] C"}, mf.tvwChapters.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal({2, 2}, pages())
         End Using
     End Sub
 
