@@ -69,7 +69,7 @@ Partial Class MainForm
 
             LoadAllKoobs()
 
-            'Set the justify alignment for the textboxes
+            'Set the justify alignment for the textboxes (rtbPreview's when a rich-text parameter shows it)
             rtbContent.SelectionAlignment = TextAlign.Justify
 
             'Set the left margina as 20 pixels. right margin will be set at runtime when resize

@@ -34,9 +34,7 @@ Friend Class BookMarks
         ' Any error in parsing or jumping is skipped, so the reader stays on its current page.
         On Error Resume Next
         Dim s As String = lstBookmar.SelectedItem.ToString
-        Dim sb() As String = s.Split(":")
-        Dim pageParts() As String = sb(1).Split("-")
-        _rd.GotoPage(CInt(pageParts(1).Trim))
+        _rd.GotoPage(CInt(s.Substring(s.LastIndexOf("Page-") + 5)))
     End Sub
 
     ''' <summary>

@@ -52,8 +52,8 @@ Friend Class Index
 
                 If pg.TagCollection.Count = 0 Then Continue For
 
-                ' Entries use the same "ChapterName : Page-N" form that lstPages_DoubleClick
-                ' splits on ":" and "-".
+                ' Entries use the same "ChapterName : Page-N" form; lstPages_DoubleClick reads N
+                ' after the last "Page-".
                 If pg.TagCollection.Contains(CStr(lstTags.SelectedItem)) Then lstPages.Items.Add(pg.ChapterName & " : Page-" & pg.PageNo)
             Next
         Catch ex As Exception : DE(ex)
@@ -64,9 +64,7 @@ Friend Class Index
         ' With no page selected or unparsable text, the error is skipped and nothing changes.
         On Error Resume Next
         Dim s As String = lstPages.SelectedItem.ToString
-        Dim sb() As String = s.Split(":")
-        Dim pageParts() As String = sb(1).Split("-")
-        _rd.GotoPage(CInt(pageParts(1).Trim))
+        _rd.GotoPage(CInt(s.Substring(s.LastIndexOf("Page-") + 5)))
     End Sub
 
     ''' <summary>

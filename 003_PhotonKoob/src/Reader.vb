@@ -311,7 +311,7 @@ Partial Class Reader
         CurrentBookPath = bp
         IO.Directory.CreateDirectory(TEMP_IMAGELOC1)
         ' Each extracted image file name is this prefix plus a unique id and ".png".
-        TEMP_IMAGELOC1_FILE = TEMP_IMAGELOC1 & "\temp"
+        TEMP_IMAGELOC1_FILE = IO.Path.Combine(TEMP_IMAGELOC1, "temp")
         pnlShelf.Hide()
         pnlMain.Hide()
         pnlTopControls.Show()
@@ -537,19 +537,13 @@ Partial Class Reader
             pnlRightTop.BackgroundImageLayout = ImageLayout.Stretch
         End If
 
-        ' Labels are only shown here when the flag is "Y". They are not hidden when it is not.
-        If ParameterList(Parameters.SHOWCHAPTER).Value = "Y" Then
-            lblChapterNameLeft.Show()
-            lblChapterNameRight.Show()
-        End If
-        If ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y" Then
-            lblChapterNoLeft.Show()
-            lblChapterNoRight.Show()
-        End If
-        If ParameterList(Parameters.SHOWPAGENO).Value = "Y" Then
-            lblLefTPageno.Show()
-            lblRightPageNo.Show()
-        End If
+        ' Each label shows only when its flag is "Y".
+        lblChapterNameLeft.Visible = ParameterList(Parameters.SHOWCHAPTER).Value = "Y"
+        lblChapterNameRight.Visible = ParameterList(Parameters.SHOWCHAPTER).Value = "Y"
+        lblChapterNoLeft.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
+        lblChapterNoRight.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
+        lblLefTPageno.Visible = ParameterList(Parameters.SHOWPAGENO).Value = "Y"
+        lblRightPageNo.Visible = ParameterList(Parameters.SHOWPAGENO).Value = "Y"
         lblExit.Image = ParameterList(Parameters.EXITIMAGE).Value
         lblAbout.Image = ParameterList(Parameters.ABOUTIMAGE).Value
         lblMinimize.Image = ParameterList(Parameters.MINIMIZEIMAGE).Value
@@ -1148,8 +1142,8 @@ Partial Class Reader
                     DontDrawLeft = True
                 Else
                     DontDrawLeft = False
-                    lblChapterNameLeft.Show()
-                    lblChapterNoLeft.Show()
+                    lblChapterNameLeft.Visible = ParameterList(Parameters.SHOWCHAPTER).Value = "Y"
+                    lblChapterNoLeft.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
                 End If
                 If P2.ChapterStart Then
                     DontDrawRight = True
@@ -1157,9 +1151,11 @@ Partial Class Reader
                     lblChapterNoRight.Hide()
                 Else
                     DontDrawRight = False
-                    lblChapterNameRight.Show()
-                    lblChapterNoRight.Show()
+                    lblChapterNameRight.Visible = ParameterList(Parameters.SHOWCHAPTER).Value = "Y"
+                    lblChapterNoRight.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
                 End If
+                pnlLeftTop.Invalidate()
+                pnlRightTop.Invalidate()
             End If
             If P2.PageID = -999 Then rtbRight.Clear()
             ' The padding page shows the next number after the left page. Example: left page 5
@@ -1414,8 +1410,10 @@ Partial Class Reader
         Try
             ListView1.Items.Clear()
             Dim fsl() As String = IO.Directory.GetFiles(KOOBSDIR, "*.koob")
+            IO.Directory.CreateDirectory(TEMP_IMAGELOC1)
+            TEMP_IMAGELOC1_FILE = IO.Path.Combine(TEMP_IMAGELOC1, "temp")
             Dim II As Integer
-            For II = 1 To ImageList1.Images.Count - 2
+            For II = ImageList1.Images.Count - 1 To 1 Step -1
                 ImageList1.Images.RemoveAt(II)
             Next
 

@@ -67,6 +67,30 @@ Public Class ReaderTests
     End Sub
 
     <Fact>
+    Public Sub ShelfListsEveryBookEachTimeWithItsThumbnailInTheTempFolder()
+        Dim book = MakeBook(Tales)
+        Dim folder = IO.Path.GetDirectoryName(book)
+        For i = 1 To 4
+            IO.File.Copy(MakeBook("UPDATE PARAMETERS SET RICHCONTENT=@p0 WHERE PARM='THUMBNAIL'", Png()), IO.Path.Combine(folder, i & ".koob"))
+        Next
+        Dim kept = TEMP_IMAGELOC1
+        Using rd = Open(book)
+            ' As in a reader started on its shelf: no book has set the temp folder yet.
+            TEMP_IMAGELOC1 = IO.Path.Combine(folder, "temp")
+            TEMP_IMAGELOC1_FILE = Nothing
+            For Each listing In {1, 2}
+                Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
+                Assert.Equal(5, rd.ListView1.Items.Count)
+                Assert.Equal(5, rd.ImageList1.Images.Count)
+                rd.ListView1.Items(0).Selected = True
+                DoubleClick(rd.ListView1)
+            Next
+            Assert.Equal(8, IO.Directory.GetFiles(TEMP_IMAGELOC1, "*.png").Length)
+        End Using
+        TEMP_IMAGELOC1 = kept
+    End Sub
+
+    <Fact>
     Public Sub OpensOnTheFrontCoverInTheBooksFontsColoursAndSize()
         Dim book = MakeBook(Tales & ";UPDATE PRIMARYDATA SET BOOKSIZE='700,500';" &
             "UPDATE PARAMETERS SET TEXTCONTENT='0,0,255' WHERE PARM='COVERTITLECOLOR';" &
@@ -126,6 +150,36 @@ Public Class ReaderTests
             Assert.Equal({"1", "2", "one", "two", "Intro"}, {rd.lblLefTPageno.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameRight.Text})
             rd.GotoPage(3)
             Assert.Equal({"3", "4", "three", "", "Middle"}, {rd.lblLefTPageno.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameLeft.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PageNumbersAndChapterLabelsShowOnlyWhenTheirFlagIsY()
+        For Each flags In {"NYN", "YNY"}
+            Dim sql = ";UPDATE PARAMETERS SET TEXTCONTENT=@p0 WHERE PARM='SHOWPAGENO';UPDATE PARAMETERS SET TEXTCONTENT=@p1 WHERE PARM='SHOWCHAPTER';" &
+                "UPDATE PARAMETERS SET TEXTCONTENT=@p2 WHERE PARM='SHOWCHAPTERNO'"
+            Using rd = Open(MakeBook(Tales & sql, CStr(flags(0)), CStr(flags(1)), CStr(flags(2))))
+                rd.GotoPage(1)
+                Dim seen = {rd.lblLefTPageno, rd.lblChapterNameRight, rd.lblChapterNoRight}.Select(Function(l) If(l.Visible, "Y", "N"))
+                Assert.Equal(flags, String.Concat(seen))
+                Assert.False(rd.lblChapterNameLeft.Visible Or rd.lblChapterNoLeft.Visible)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RuleUnderTheHeaderIsRedrawnOnEachSpread()
+        Using rd = Open(MakeBook("INSERT INTO CHAPTERS(ID,CHAPTERNO,NAME) VALUES(1,1,'A'),(2,2,'B');" &
+                                 "INSERT INTO PAGES(ID,CHAPTERID,CHAPTERPAGENO) VALUES(1,1,1),(2,2,1),(3,2,2),(4,2,3)"))
+            rd.GotoPage(1)
+            Application.DoEvents()
+            Dim ruled As New List(Of Control)
+            For Each strip In {rd.pnlLeftTop, rd.pnlRightTop}
+                AddHandler strip.Paint, Sub(s, e) If e.ClipRectangle.Contains(20, strip.Height - 2) Then ruled.Add(s)
+            Next
+            Press(rd, Keys.Right)
+            Assert.Equal("InnerPage3", Shown(rd))
+            Assert.Equal({rd.pnlLeftTop, rd.pnlRightTop}, ruled.Distinct.OrderBy(Function(c) c.Left))
         End Using
     End Sub
 
@@ -209,6 +263,31 @@ Public Class ReaderTests
             Assert.Equal("InnerPage3", Shown(rd))
             Press(ix, Keys.Escape)
             Assert.True(ix.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BookmarkAndIndexEntriesOfAChapterNamedWithAColonOpenTheirPage()
+        Using rd = Open(MakeBook(Tales & ";UPDATE CHAPTERS SET NAME='Q&A: Tips' WHERE ID=6"))
+            rd.GotoPage(3)
+            rd.BookmarkPageToolStripMenuItem.PerformClick()
+            rd.GotoPage(1)
+            Press(rd, Keys.Alt Or Keys.B)
+            Dim bm = Application.OpenForms.OfType(Of BookMarks).Single
+            Assert.Equal({"Q&A: Tips : Page-3"}, bm.lstBookmar.Items.Cast(Of String))
+            bm.lstBookmar.SelectedIndex = 0
+            Application.DoEvents()
+            Assert.Equal("InnerPage3", Shown(rd))
+            bm.Close()
+            rd.GotoPage(1)
+            Press(rd, Keys.Alt Or Keys.I)
+            Dim ix = Application.OpenForms.OfType(Of Index).Single
+            ix.lstTags.SelectedItem = "c"
+            DoubleClick(ix.lstTags)
+            ix.lstPages.SelectedIndex = 0
+            DoubleClick(ix.lstPages)
+            Assert.Equal("InnerPage3", Shown(rd))
+            ix.Close()
         End Using
     End Sub
 
