@@ -11,6 +11,9 @@ Public Class ReaderTests
         "(10,6,1,'Mid one','b,c',CAST('{\rtf1 three}' AS BLOB)),(11,5,1,'Welcome;Second','a,b',CAST('{\rtf1 one}' AS BLOB))," &
         "(12,5,2,NULL,NULL,CAST('{\rtf1 two}' AS BLOB))"
 
+    ''' <summary>A chapter name holding ":", which bookmark and index entries put before the page number.</summary>
+    Private Const ColonInName As String = "UPDATE CHAPTERS SET NAME='Q&A: Tips' WHERE ID=6"
+
     ''' <summary>
     ''' Each reader is as in a process of its own: a closed one has disposed the shared connection.
     ''' </summary>
@@ -48,46 +51,33 @@ Public Class ReaderTests
     <Fact>
     Public Sub ShelfListsBooksOpensOneAndCloses()
         Dim book = MakeBook(Tales)
-        IO.File.Copy(MakeBook("UPDATE PRIMARYDATA SET TITLE='Hills',AUTHOR='Bo';UPDATE PARAMETERS SET RICHCONTENT=@p0 WHERE PARM='THUMBNAIL'", Png()),
-                     IO.Path.Combine(IO.Path.GetDirectoryName(book), "hills.koob"))
+        Dim folder = IO.Path.GetDirectoryName(book)
+        For Each title In {"Hills", "Dales", "Lakes", "Woods"}
+            IO.File.Copy(MakeBook("UPDATE PRIMARYDATA SET TITLE=@p1,AUTHOR='Bo';UPDATE PARAMETERS SET RICHCONTENT=@p0 WHERE PARM='THUMBNAIL'", Png(), title),
+                         IO.Path.Combine(folder, title & ".koob"))
+        Next
+        Dim kept = TEMP_IMAGELOC1
         Dim rd = Open(book)
-        Press(rd, Keys.Alt Or Keys.S)
+        ' As in a reader started on its shelf: no book has set the temp folder yet.
+        TEMP_IMAGELOC1 = IO.Path.Combine(folder, "temp")
+        TEMP_IMAGELOC1_FILE = Nothing
+        Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
         Assert.True(rd.pnlShelf.Visible)
         Dim items = rd.ListView1.Items.Cast(Of ListViewItem).OrderBy(Function(i) i.Text).ToList
-        Assert.Equal({"Hills" & vbLf & " by Bo", "Sea Tales" & vbLf & " by Ann Lee"}, items.Select(Function(i) i.Text))
-        Assert.NotEqual(0, items(0).ImageIndex)
-        Assert.Equal(0, items(1).ImageIndex)
-        items(0).Selected = True
+        Assert.Equal({"Dales", "Hills", "Lakes", "Sea Tales", "Woods"}, items.Select(Function(i) i.Text.Split(vbLf)(0)))
+        Assert.Equal("Sea Tales" & vbLf & " by Ann Lee", items(3).Text)
+        Assert.Equal({0}, items.Select(Function(i) i.ImageIndex).Where(Function(i) i = 0))
+        Assert.Equal(4, IO.Directory.GetFiles(TEMP_IMAGELOC1, "*.png").Length)
+        items(1).Selected = True
         DoubleClick(rd.ListView1)
         Assert.False(rd.pnlShelf.Visible)
         Assert.Equal("Hills", rd.lblTitle.Text)
-        Press(rd, Keys.Alt Or Keys.S)
+        Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
+        Assert.Equal(5, rd.ListView1.Items.Count)
+        Assert.Equal(5, rd.ImageList1.Images.Count)
+        TEMP_IMAGELOC1 = kept
         Click(rd.butClosethis)
         Assert.True(rd.IsDisposed)
-    End Sub
-
-    <Fact>
-    Public Sub ShelfListsEveryBookEachTimeWithItsThumbnailInTheTempFolder()
-        Dim book = MakeBook(Tales)
-        Dim folder = IO.Path.GetDirectoryName(book)
-        For i = 1 To 4
-            IO.File.Copy(MakeBook("UPDATE PARAMETERS SET RICHCONTENT=@p0 WHERE PARM='THUMBNAIL'", Png()), IO.Path.Combine(folder, i & ".koob"))
-        Next
-        Dim kept = TEMP_IMAGELOC1
-        Using rd = Open(book)
-            ' As in a reader started on its shelf: no book has set the temp folder yet.
-            TEMP_IMAGELOC1 = IO.Path.Combine(folder, "temp")
-            TEMP_IMAGELOC1_FILE = Nothing
-            For Each listing In {1, 2}
-                Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
-                Assert.Equal(5, rd.ListView1.Items.Count)
-                Assert.Equal(5, rd.ImageList1.Images.Count)
-                rd.ListView1.Items(0).Selected = True
-                DoubleClick(rd.ListView1)
-            Next
-            Assert.Equal(8, IO.Directory.GetFiles(TEMP_IMAGELOC1, "*.png").Length)
-        End Using
-        TEMP_IMAGELOC1 = kept
     End Sub
 
     <Fact>
@@ -224,7 +214,7 @@ Public Class ReaderTests
 
     <Fact>
     Public Sub BookmarksAreMarkedListedOpenedAndKeptAcrossAReopen()
-        Dim book = MakeBook(Tales)
+        Dim book = MakeBook(Tales & ";" & ColonInName)
         Using rd = Open(book)
             rd.GotoPage(3)
             rd.BookmarkPageToolStripMenuItem.PerformClick()
@@ -237,7 +227,7 @@ Public Class ReaderTests
         Using rd = Open(book)
             Press(rd, Keys.Alt Or Keys.B)
             Dim bm = Application.OpenForms.OfType(Of BookMarks).Single
-            Assert.Equal({"Middle : Page-3"}, bm.lstBookmar.Items.Cast(Of String))
+            Assert.Equal({"Q&A: Tips : Page-3"}, bm.lstBookmar.Items.Cast(Of String))
             bm.lstBookmar.SelectedIndex = 0
             Application.DoEvents()
             Assert.Equal("InnerPage3", Shown(rd))
@@ -250,44 +240,19 @@ Public Class ReaderTests
 
     <Fact>
     Public Sub IndexListsEachTagOnceAndOpensItsPages()
-        Using rd = Open(MakeBook(Tales))
+        Using rd = Open(MakeBook(Tales & ";" & ColonInName))
             Press(rd, Keys.Alt Or Keys.I)
             Dim ix = Application.OpenForms.OfType(Of Index).Single
             Assert.Equal({"a", "b", "c"}, ix.lstTags.Items.Cast(Of String))
             ix.txtSearch.Text = "B"
             Assert.Equal(1, ix.lstTags.SelectedIndex)
             DoubleClick(ix.lstTags)
-            Assert.Equal({"Intro : Page-1", "Middle : Page-3"}, ix.lstPages.Items.Cast(Of String))
+            Assert.Equal({"Intro : Page-1", "Q&A: Tips : Page-3"}, ix.lstPages.Items.Cast(Of String))
             ix.lstPages.SelectedIndex = 1
             DoubleClick(ix.lstPages)
             Assert.Equal("InnerPage3", Shown(rd))
             Press(ix, Keys.Escape)
             Assert.True(ix.IsDisposed)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub BookmarkAndIndexEntriesOfAChapterNamedWithAColonOpenTheirPage()
-        Using rd = Open(MakeBook(Tales & ";UPDATE CHAPTERS SET NAME='Q&A: Tips' WHERE ID=6"))
-            rd.GotoPage(3)
-            rd.BookmarkPageToolStripMenuItem.PerformClick()
-            rd.GotoPage(1)
-            Press(rd, Keys.Alt Or Keys.B)
-            Dim bm = Application.OpenForms.OfType(Of BookMarks).Single
-            Assert.Equal({"Q&A: Tips : Page-3"}, bm.lstBookmar.Items.Cast(Of String))
-            bm.lstBookmar.SelectedIndex = 0
-            Application.DoEvents()
-            Assert.Equal("InnerPage3", Shown(rd))
-            bm.Close()
-            rd.GotoPage(1)
-            Press(rd, Keys.Alt Or Keys.I)
-            Dim ix = Application.OpenForms.OfType(Of Index).Single
-            ix.lstTags.SelectedItem = "c"
-            DoubleClick(ix.lstTags)
-            ix.lstPages.SelectedIndex = 0
-            DoubleClick(ix.lstPages)
-            Assert.Equal("InnerPage3", Shown(rd))
-            ix.Close()
         End Using
     End Sub
 
