@@ -48,9 +48,10 @@ namespace Photon.Koob
 				string sect;
 				foreach (string scank in sections) {
 					sect = scank;
-					// Each section is its own key, so repeating a section (for example "a;a")
-					// makes Collection.Add throw, leaving the items before it added.
-					_ttlcoll.Add(sect, sect, null, null);
+					// Each section is its own key, so a repeated section (for example "a;a")
+					// is listed once.
+					if (!_ttlcoll.Contains(sect))
+						_ttlcoll.Add(sect, sect, null, null);
 				}
 			}
 		}
@@ -75,9 +76,10 @@ namespace Photon.Koob
 				string sect;
 				foreach (string scank in sections) {
 					sect = scank;
-					// Tags are keyed by their text too. Duplicates throw, and spaces after commas
-					// are kept in the keys.
-					_tagColl.Add(sect, sect, null, null);
+					// Tags are keyed by their text too. A repeated tag, in any letter case, is
+					// listed once, and spaces after commas are kept in the keys.
+					if (!_tagColl.Contains(sect))
+						_tagColl.Add(sect, sect, null, null);
 				}
 			}
 		}

@@ -131,6 +131,7 @@ Partial Class MainForm
 
             dr.Close()
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Close()
             DE(ex)
         End Try
     End Sub
@@ -272,7 +273,7 @@ Partial Class MainForm
                         sw.Write(text)
                     End Using
                 End Using
-                Return ms.GetBuffer
+                Return ms.ToArray
             End Using
 
         Catch ex As Exception
@@ -705,6 +706,7 @@ Partial Class MainForm
                     If fnt.Style = FontStyle.Italic Then styleText = "Italic"
                     If fnt.Style = FontStyle.Regular Then styleText = "Regular"
                     If fnt.Style = FontStyle.Strikeout Then styleText = "Strikeout"
+                    If styleText = "" Then styleText = fnt.Style.ToString.Replace(" ", "")
 
                     butFont.Text = "Name=" & name & ";Size=" & size & ";Style=" & styleText
                     butFont.Font = .Font

@@ -170,9 +170,11 @@ Public Class MainFormTests
             Assert.Equal({"N", "45", "About the sea"}, {Parm(mf, "TEXTCONTENT", "SHOWPAGENO"), Parm(mf, "TEXTCONTENT", "PAGEMARGINRIGHT"), Parm(mf, "BIGTEXTCONTENT", "BACKCOVERDETAILS")})
 
             SelectParameter(mf, "HEADERFONT")
-            mf.butFont.Text = "Name=DejaVu Sans;Size=14;Style=Bold"
-            Answering(Sub() mf.butFont.PerformClick(), Sub(f) Choose(f, "OK"))
-            Assert.Equal("Name=DejaVu Sans;Size=14;Style=Bold", Parm(mf, "TEXTCONTENT", "HEADERFONT"))
+            For Each style In {"Bold", "Bold,Italic,Underline"}
+                mf.butFont.Text = "Name=DejaVu Sans;Size=14;Style=" & style
+                Answering(Sub() mf.butFont.PerformClick(), Sub(f) Choose(f, "OK"))
+                Assert.Equal("Name=DejaVu Sans;Size=14;Style=" & style, Parm(mf, "TEXTCONTENT", "HEADERFONT"))
+            Next
             SelectParameter(mf, "PAGECOLOR")
             mf.butColor.BackColor = Color.FromArgb(10, 20, 30)
             Answering(Sub() mf.butColor.PerformClick(), Sub(f) Choose(f, "OK"))
@@ -224,7 +226,11 @@ Public Class MainFormTests
             mf.txtPageTitle.Text = "Welcome"
             mf.txtTags.Text = "sea,ship"
             mf.rtbContent.Text = "It was a calm day."
+            Dim rtf = mf.rtbContent.Rtf
             mf.butModifyPage.PerformClick()
+            ' The gzip data ends in the length of what it holds, with nothing after it.
+            Dim stored As Byte() = Query(Book(mf), "SELECT CONTENT FROM PAGES WHERE PAGETITLE='Welcome'")
+            Assert.Equal(Text.Encoding.UTF8.GetByteCount(rtf), BitConverter.ToInt32(stored, stored.Length - 4))
             mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(1)
             mf.tvwChapters.SelectedNode = mf.tvwChapters.Nodes(0).Nodes(0)
             Assert.Equal({"Welcome", "sea,ship", "It was a calm day."}, {mf.txtPageTitle.Text, mf.txtTags.Text, mf.rtbContent.Text.Trim})

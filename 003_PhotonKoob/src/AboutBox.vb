@@ -11,9 +11,8 @@ Friend Class AboutBox
         lblAuthor.Text = "Author :" & ReaderMod.Primary(KoobEnums.PrimaryData.Author)
         lblCreatedby.Text = "Created by :" & ReaderMod.Primary(KoobEnums.PrimaryData.CreatdApp) & "  V:" & ReaderMod.Primary(KoobEnums.PrimaryData.AppVersion)
         lblDBVersion.Text = "Koob DB V:" & ReaderMod.Primary(KoobEnums.PrimaryData.DBVersion)
-        ' CDate throws when the stored publish date cannot be read as a date, which stops this
-        ' handler before the application labels below are filled.
-        lblPublishDate.Text = "Publish date:" & Format(CDate(ReaderMod.Primary(KoobEnums.PrimaryData.PublishDate)), "dd-MMM-yyyy")
+        ' A stored publish date that cannot be read as a date is shown as it is stored.
+        lblPublishDate.Text = "Publish date:" & If(IsDate(ReaderMod.Primary(KoobEnums.PrimaryData.PublishDate)), Format(CDate(ReaderMod.Primary(KoobEnums.PrimaryData.PublishDate)), "dd-MMM-yyyy"), ReaderMod.Primary(KoobEnums.PrimaryData.PublishDate))
 
         lblAppName.Text = Application.ProductName
         ' Version.ToString gives all four parts, e.g. 1.2.0.0.

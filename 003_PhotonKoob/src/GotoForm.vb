@@ -10,8 +10,9 @@ Friend Class GotoForm
             Exit Sub
         End If
 
-        ' Or does not short-circuit, so both comparisons always run.
-        If CInt(txtGoto.Text) > PageList.Count Or CInt(txtGoto.Text) < 1 Then
+        ' Or does not short-circuit, so both comparisons always run. CDbl takes any number that
+        ' IsNumeric passes, however large.
+        If CDbl(txtGoto.Text) > PageList.Count Or CDbl(txtGoto.Text) < 1 Then
             MsgBox("Page number should be in between the existing pages", MsgBoxStyle.Information)
             Exit Sub
         End If

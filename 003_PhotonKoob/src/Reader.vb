@@ -344,7 +344,7 @@ Partial Class Reader
         lblTitle.Location = New Point(3 * (pnlCover.Width / 4) - (lblTitle.Width / 2), 50)
         lblSubTitle.Location = New Point(3 * (pnlCover.Width / 4) - (lblSubTitle.Width / 2) + 50, lblTitle.Height + 10 + 50)
         lblAuthor.Location = New Point(3 * (pnlCover.Width / 4) - (lblAuthor.Width / 2), pnlCover.Height - 200)
-        lblPublished.Location = New Point(1 * (pnlCover.Width / 4) - (lblAuthor.Width / 2), pnlCover.Height - 320)
+        lblPublished.Location = New Point(1 * (pnlCover.Width / 4) - (lblPublished.Width / 2), pnlCover.Height - 320)
         lblBackCoverDetails.Size = New Size((pnlCover.Width / 2) - 50, pnlCover.Height - 120)
         lblBackCoverDetails.Location = New Point(20, 100)
     End Sub
@@ -420,7 +420,7 @@ Partial Class Reader
             lblTitle.Text = Primary(PrimaryData.Title)
             lblSubTitle.Text = Primary(PrimaryData.SubTitle)
             lblAuthor.Text = "by " & Primary(PrimaryData.Author)
-            lblPublished.Text = "Publish date: " & Format(CDate(Primary(PrimaryData.PublishDate)), "dd-MMM-yyyy") & ControlChars.Lf & " App: " & Primary(PrimaryData.CreatdApp)
+            lblPublished.Text = "Publish date: " & If(IsDate(Primary(PrimaryData.PublishDate)), Format(CDate(Primary(PrimaryData.PublishDate)), "dd-MMM-yyyy"), Primary(PrimaryData.PublishDate)) & ControlChars.Lf & " App: " & Primary(PrimaryData.CreatdApp)
             ' BOOKSIZE holds "width,height". Example: "800,600" sizes the form to 800×600, which
             ' also raises Resize.
             Dim ta() As String = Primary(PrimaryData.BookSize).Split(",")
@@ -578,14 +578,26 @@ Partial Class Reader
         ErasePen = New Pen(CType(ParameterList(Parameters.PAGECOLOR).Value, Color), 1)
     End Sub
     ''' <summary>
-    ''' The one connection object is reused across books: it is closed if open and pointed at the
-    ''' new file. A new command is built each time.
+    ''' The one connection object is reused across books: the open book's bookmarks are written
+    ''' back as on closing, then it is closed and pointed at the new file. A new command is built
+    ''' each time.
     ''' </summary>
     Private Sub FirstSetBook()
         Try
 
             If cnRdr IsNot Nothing Then
                 If cnRdr.State = ConnectionState.Open Then
+                    cmRdr.Parameters.Clear()
+                    cmRdr.CommandText = "DELETE FROM BOOKMARKS"
+                    cmRdr.ExecuteNonQuery()
+                    cmRdr.CommandText = "INSERT INTO BOOKMARKS(PAGEID) VALUES(?)"
+                    cmRdr.Parameters.Add("PAGEID", DbType.Int32)
+                    For Each p As Page In PageList.Values
+                        If p.BookMarked Then
+                            cmRdr.Parameters("PAGEID").Value = p.PageID
+                            cmRdr.ExecuteNonQuery()
+                        End If
+                    Next
                     cnRdr.Close()
                 End If
             Else
@@ -893,7 +905,7 @@ Partial Class Reader
                         zipfilewriter.Write(text)
                     End Using
                 End Using
-                Return ms.GetBuffer()
+                Return ms.ToArray()
             End Using
         Catch ex As Exception
             DE(ex)
@@ -1384,8 +1396,9 @@ Partial Class Reader
     Private Sub pnlTopRightAck_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlTopRightAck.Paint
         If IsInitialized = False Then Return
         ' A rule across the middle half of the header. Example: width 333 runs from 83 to 249.
-        Dim TP As New Pen(CType(ParameterList(Parameters.HEADERFOOTERCOLOR).Value, Color), 2)
-        e.Graphics.DrawLine(TP, CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2, 3 * CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2)
+        Using TP As New Pen(CType(ParameterList(Parameters.HEADERFOOTERCOLOR).Value, Color), 2)
+            e.Graphics.DrawLine(TP, CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2, 3 * CInt(pnlTopRightAck.Width / 4), pnlTopRightAck.Height - 2)
+        End Using
     End Sub
     Private Sub lblAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAbout.Click
         AboutBox.ShowDialog(Me)
@@ -1433,7 +1446,7 @@ Partial Class Reader
                 drdr = cmdRDR.ExecuteReader
                 LVI = New ListViewItem
                 drdr.Read()
-                If drdr.IsDBNull(0) = False Then
+                If drdr.HasRows AndAlso drdr.IsDBNull(0) = False Then
                     Dim BYTES As Byte() = drdr(0)
                     Dim TEMPFILE As String = TEMP_IMAGELOC1_FILE & GETUNIQUEID() & ".png"
                     Dim SW As New StreamWriter(TEMPFILE, False)
@@ -1464,6 +1477,8 @@ Partial Class Reader
                 Else
                     drdr.Close()
                 End If
+                cmdRDR.Dispose()
+                shelfConn.Close()
             Next
         Catch ex As Exception
             DE(ex)

@@ -45,6 +45,7 @@ Module ReaderMod
 
     ''' <summary>
     ''' EM_SETMARGINS changes only the margin flagged in wParam; the other margin keeps its width.
+    ''' lParam's low word is the left width and its high word the right width.
     ''' </summary>
     Public Sub SetMArgin(ByVal martype As MarginType, ByVal handle As IntPtr, ByVal marginamt As Integer)
         Select Case martype
@@ -52,7 +53,7 @@ Module ReaderMod
                 Dim dwMargins As Integer = marginamt
                 SendMessageLong(handle, EM_SETMARGINS, (EC_LEFTMARGIN), (dwMargins))
             Case MarginType.Right
-                SendMessageLong(handle, EM_SETMARGINS, (EC_RIGHTMARGIN), (marginamt))
+                SendMessageLong(handle, EM_SETMARGINS, (EC_RIGHTMARGIN), (marginamt << 16))
         End Select
     End Sub
 

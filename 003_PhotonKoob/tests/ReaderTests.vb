@@ -33,7 +33,7 @@ Public Class ReaderTests
         End Using
     End Function
 
-    ''' <summary>Page content compressed as the editor stores it: the whole gzip buffer.</summary>
+    ''' <summary>Page content as earlier editors stored it: the whole gzip buffer, zeros after its end too.</summary>
     Private Shared Function Gzip(ByVal text As String) As Byte()
         Using ms As New IO.MemoryStream
             Using gz As New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Compress), sw As New IO.StreamWriter(gz)
@@ -235,6 +235,11 @@ Public Class ReaderTests
             rd.BookmarkPageToolStripMenuItem.PerformClick()
             Assert.False(rd.lblPageBookmark.Visible)
             bm.Close()
+            ' Opening a book from the shelf first writes back the bookmarks of the open one.
+            Press(rd, Keys.Alt Or Keys.S)
+            rd.ListView1.Items(0).Selected = True
+            DoubleClick(rd.ListView1)
+            Assert.Equal(0L, Query(book, "SELECT COUNT(*) FROM BOOKMARKS"))
         End Using
     End Sub
 
