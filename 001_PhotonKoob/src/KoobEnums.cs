@@ -274,11 +274,9 @@ namespace Photon.Koob
 			{
 				//returns the number of values in the Parameters enumeration
 
-				Array tArray;
 				// The count comes from the enum itself and not from the name switch, so it is 56
 				// for the members listed above. Enum.GetValues builds a new array on each read.
-				tArray = Enum.GetValues(typeof(Parameters));
-				return tArray.Length;
+				return Enum.GetValues(typeof(Parameters)).Length;
 			}
 			
 		}
@@ -304,11 +302,9 @@ namespace Photon.Koob
 			{
 				//returns the number of values in the PrimaryData enumeration
 
-				Array tArray;
 				// This counts every PrimaryData member, 10 as listed, so adding a member raises
 				// this count.
-				tArray = Enum.GetValues(typeof(PrimaryData));
-				return tArray.Length;
+				return Enum.GetValues(typeof(PrimaryData)).Length;
 			}
 			
 		}

@@ -42,12 +42,10 @@ namespace Photon.Koob
 					return;
 				}
 				//unlikely but guard anyway
-				if (((sections.Length == 1)) & ((sections[0]).ToString() == "")) {
+				if (((sections.Length == 1)) & (sections[0] == "")) {
 					return;
 				}
-				string sect;
-				foreach (string scank in sections) {
-					sect = scank;
+				foreach (string sect in sections) {
 					// Each section is its own key, so a repeated section (for example "a;a")
 					// is listed once.
 					if (!_ttlcoll.Contains(sect))
@@ -55,7 +53,7 @@ namespace Photon.Koob
 				}
 			}
 		}
-		public Collection PagETitleCollection {
+		public Collection PageTitleCollection {
 			get { return _ttlcoll; }
 		}
 		public string Tags {
@@ -70,12 +68,10 @@ namespace Photon.Koob
 					return;
 				}
 				//unlikely but guard anyway
-				if (((sections.Length == 1)) & ((sections[0]).ToString() == "")) {
+				if (((sections.Length == 1)) & (sections[0] == "")) {
 					return;
 				}
-				string sect;
-				foreach (string scank in sections) {
-					sect = scank;
+				foreach (string sect in sections) {
 					// Tags are keyed by their text too. A repeated tag, in any letter case, is
 					// listed once, and spaces after commas are kept in the keys.
 					if (!_tagColl.Contains(sect))

@@ -31,7 +31,6 @@ namespace Photon.Koob
 			get {
 				// Any parameter not listed falls through to the enum's zero value, so callers get
 				// that type rather than an error.
-				var pt = default (KoobEnums.ParameterType);
 				switch (_parm) {
 					case KoobEnums.Parameters.ACKNOWLEDGEMENTS:
 						return KoobEnums.ParameterType.Richtext;
@@ -99,7 +98,7 @@ namespace Photon.Koob
 					case KoobEnums.Parameters.BACKCOVERDETAILS:
 						return KoobEnums.ParameterType.StringData;
 					default:
-						return pt;
+						return default(KoobEnums.ParameterType);
 				}
 			}
 		}
@@ -110,16 +109,13 @@ namespace Photon.Koob
 		[IndexerName("ImageSize")]
 		public Size this[int bookwidth, int bookheight] {
 			get {
-				Size gs = default(Size);
 				int x, y;
 			
 				switch (_parm) {
 					case KoobEnums.Parameters.FRONTCOVER:
 					case KoobEnums.Parameters.BACKCOVER:
-						// A book 800 x 600 gives 800-30-2 = 768 wide and 600-2-40 = 558 high. The
-						// cast and Math.Round add nothing here, since all operands are whole
-						// numbers.
-						x = (int)Math.Round((double)bookwidth - 30 - EDGEBUFFER);
+						// A book 800 x 600 gives 800-30-2 = 768 wide and 600-2-40 = 558 high.
+						x = bookwidth - 30 - EDGEBUFFER;
 						y = bookheight - EDGEBUFFER - CONTROLMARGIN;
 						return new Size(x, y);
 					case KoobEnums.Parameters.FRONTINNER:
@@ -200,7 +196,7 @@ namespace Photon.Koob
 					case KoobEnums.Parameters.BACKCOVERDETAILCOLOR:
 					// DRAWBOTTOMLINE and anything unlisted also land here, returning 0 x 0.
 					default:
-						return gs;
+						return default(Size);
 				}
 			}
 		}

@@ -44,11 +44,11 @@ namespace Photon.Koob
         public void PageTitlesAndTagsSplitIntoLists()
         {
             var page = new Page { Title = "", Tags = "" };
-            Assert.Equal(0, page.PagETitleCollection.Count);
+            Assert.Equal(0, page.PageTitleCollection.Count);
             Assert.Equal(0, page.TagCollection.Count);
             page.Title = "Start;Middle";
             page.Tags = "sea,ship,storm";
-            Assert.Equal(new object[] { "Start", "Middle" }, page.PagETitleCollection.Cast<object>());
+            Assert.Equal(new object[] { "Start", "Middle" }, page.PageTitleCollection.Cast<object>());
             Assert.Equal(new object[] { "sea", "ship", "storm" }, page.TagCollection.Cast<object>());
         }
     }

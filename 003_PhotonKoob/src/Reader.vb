@@ -714,7 +714,7 @@ Partial Class Reader
                     lstToc.Items.Add(TL)
                 End If
                 If Not String.IsNullOrEmpty(p.Title) Then
-                    For Each T In p.PagETitleCollection
+                    For Each T In p.PageTitleCollection
                         LI = New ListViewItem("      " & p.ChapterNo & "." & subcount & " " & T)
                         LI.Font = ParameterList(Parameters.FOOTERFONT).Value
                         LI.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
