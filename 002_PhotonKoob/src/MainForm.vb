@@ -73,7 +73,7 @@ Partial Class MainForm
             rtbContent.SelectionAlignment = TextAlign.Justify
 
             'Set the left margina as 20 pixels. right margin will be set at runtime when resize
-            SetMArgin(MarginType.Left, rtbContent.Handle, 20)
+            SetMargin(MarginType.Left, rtbContent.Handle, 20)
         Catch ex As Exception
             DE(ex)
         End Try
@@ -987,7 +987,7 @@ Partial Class MainForm
                 rtbPreview.Clear()
                 'Only now that it is shown in its tab page: its window, made while hidden, would stay out of sight
                 rtbPreview.SelectionAlignment = TextAlign.Justify
-                SetMArgin(MarginType.Left, rtbPreview.Handle, 20)
+                SetMargin(MarginType.Left, rtbPreview.Handle, 20)
                 LoadRichtext(parm)
             Case "C"
                 GetCharValue(parm)

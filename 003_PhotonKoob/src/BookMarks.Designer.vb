@@ -22,24 +22,24 @@ Partial Class BookMarks
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lstBookmar = New System.Windows.Forms.ListBox()
+        Me.lstBookmarks = New System.Windows.Forms.ListBox()
         Me.SuspendLayout()
         '
-        'lstBookmar
+        'lstBookmarks
         '
-        Me.lstBookmar.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lstBookmar.FormattingEnabled = True
-        Me.lstBookmar.Location = New System.Drawing.Point(0, 0)
-        Me.lstBookmar.Name = "lstBookmar"
-        Me.lstBookmar.Size = New System.Drawing.Size(435, 290)
-        Me.lstBookmar.TabIndex = 0
+        Me.lstBookmarks.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lstBookmarks.FormattingEnabled = True
+        Me.lstBookmarks.Location = New System.Drawing.Point(0, 0)
+        Me.lstBookmarks.Name = "lstBookmarks"
+        Me.lstBookmarks.Size = New System.Drawing.Size(435, 290)
+        Me.lstBookmarks.TabIndex = 0
         '
         'BookMarks
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(435, 292)
-        Me.Controls.Add(Me.lstBookmar)
+        Me.Controls.Add(Me.lstBookmarks)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.KeyPreview = True
         Me.MaximizeBox = False
@@ -51,5 +51,5 @@ Partial Class BookMarks
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents lstBookmar As System.Windows.Forms.ListBox
+    Friend WithEvents lstBookmarks As System.Windows.Forms.ListBox
 End Class

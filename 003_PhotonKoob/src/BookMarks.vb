@@ -16,24 +16,24 @@ Friend Class BookMarks
     ''' back into a page number. PageList is walked from 1 to Count.
     ''' </summary>
     Private Sub LoadBookmarks()
-        lstBookmar.Items.Clear()
+        lstBookmarks.Items.Clear()
 
         Dim i As Int32
         Dim pg As Page
         For i = 1 To PageList.Count
             pg = PageList.Item(i)
             If pg.BookMarked Then
-                lstBookmar.Items.Add(pg.ChapterName & " : Page-" & pg.PageNo)
+                lstBookmarks.Items.Add(pg.ChapterName & " : Page-" & pg.PageNo)
             End If
         Next
     End Sub
 
-    Private Sub lstBookmar_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBookmar.SelectedIndexChanged
-        If lstBookmar.SelectedItems.Count = 0 Then Exit Sub
+    Private Sub lstBookmarks_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBookmarks.SelectedIndexChanged
+        If lstBookmarks.SelectedItems.Count = 0 Then Exit Sub
 
         ' Any error in parsing or jumping is skipped, so the reader stays on its current page.
         On Error Resume Next
-        Dim s As String = lstBookmar.SelectedItem.ToString
+        Dim s As String = lstBookmarks.SelectedItem.ToString
         _rd.GotoPage(CInt(s.Substring(s.LastIndexOf("Page-") + 5)))
     End Sub
 

@@ -33,7 +33,7 @@ Friend Class GotoForm
 
         ' For example, 10 pages shows "/ 10 pages".
         lblPages.Text = "/ " & PageList.Count & " pages"
-        txtGoto.Text = CStr(1)
+        txtGoto.Text = "1"
 
     End Sub
 

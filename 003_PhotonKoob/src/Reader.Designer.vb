@@ -25,7 +25,7 @@ Partial Class Reader
         Me.components = New System.ComponentModel.Container()
         Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem("tex")
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Reader))
-        Me.lblLefTPageno = New System.Windows.Forms.Label()
+        Me.lblLeftPageNo = New System.Windows.Forms.Label()
         Me.pnlRightBottom = New System.Windows.Forms.Panel()
         Me.lblRightPageNo = New System.Windows.Forms.Label()
         Me.pnlRightTop = New System.Windows.Forms.Panel()
@@ -99,17 +99,17 @@ Partial Class Reader
         Me.pnlBackGroundContainer.SuspendLayout()
         Me.SuspendLayout()
         '
-        'lblLefTPageno
+        'lblLeftPageNo
         '
-        Me.lblLefTPageno.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.lblLeftPageNo.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lblLefTPageno.AutoSize = True
-        Me.lblLefTPageno.Location = New System.Drawing.Point(146, 9)
-        Me.lblLefTPageno.Name = "lblLefTPageno"
-        Me.lblLefTPageno.Size = New System.Drawing.Size(46, 13)
-        Me.lblLefTPageno.TabIndex = 0
-        Me.lblLefTPageno.Text = "PageNo"
-        Me.lblLefTPageno.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblLeftPageNo.AutoSize = True
+        Me.lblLeftPageNo.Location = New System.Drawing.Point(146, 9)
+        Me.lblLeftPageNo.Name = "lblLeftPageNo"
+        Me.lblLeftPageNo.Size = New System.Drawing.Size(46, 13)
+        Me.lblLeftPageNo.TabIndex = 0
+        Me.lblLeftPageNo.Text = "PageNo"
+        Me.lblLeftPageNo.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'pnlRightBottom
         '
@@ -192,7 +192,7 @@ Partial Class Reader
         'pnlBottomLeft
         '
         Me.pnlBottomLeft.BackColor = System.Drawing.SystemColors.Window
-        Me.pnlBottomLeft.Controls.Add(Me.lblLefTPageno)
+        Me.pnlBottomLeft.Controls.Add(Me.lblLeftPageNo)
         Me.pnlBottomLeft.Location = New System.Drawing.Point(46, 442)
         Me.pnlBottomLeft.Name = "pnlBottomLeft"
         Me.pnlBottomLeft.Size = New System.Drawing.Size(390, 60)
@@ -731,7 +731,7 @@ Partial Class Reader
     End Sub
     Friend WithEvents rtbRight As Photon.Koob.MyRTB
     Friend WithEvents rtbLeft As Photon.Koob.MyRTB
-    Friend WithEvents lblLefTPageno As System.Windows.Forms.Label
+    Friend WithEvents lblLeftPageNo As System.Windows.Forms.Label
     Friend WithEvents pnlRightBottom As System.Windows.Forms.Panel
     Friend WithEvents lblRightPageNo As System.Windows.Forms.Label
     Friend WithEvents pnlRightTop As System.Windows.Forms.Panel

@@ -26,7 +26,7 @@ Partial Class Reader
     ''' <summary>
     ''' Three page-flip players, used in turn through soundno.
     ''' </summary>
-    Private x(2) As System.Media.SoundPlayer
+    Private FlipPlayers(2) As System.Media.SoundPlayer
 
     Private LMargin As Integer = 40
     Private RMargin As Integer = 40
@@ -70,9 +70,9 @@ Partial Class Reader
         cnRdr.Dispose()
         ' The players are Nothing when no book was ever opened. On Error Resume Next steps past
         ' that.
-        x(0).Dispose()
-        x(1).Dispose()
-        x(2).Dispose()
+        FlipPlayers(0).Dispose()
+        FlipPlayers(1).Dispose()
+        FlipPlayers(2).Dispose()
     End Sub
     Private soundno As Integer = 0
 
@@ -92,15 +92,15 @@ Partial Class Reader
     ''' </summary>
     Private Sub LoadSounds()
         Try
-            x(0) = New System.Media.SoundPlayer()
-            x(1) = New System.Media.SoundPlayer()
-            x(2) = New System.Media.SoundPlayer()
-            x(0).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-10.wav"
-            x(1).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-2.wav"
-            x(2).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-1.wav"
-            x(0).Load()
-            x(1).Load()
-            x(2).Load()
+            FlipPlayers(0) = New System.Media.SoundPlayer()
+            FlipPlayers(1) = New System.Media.SoundPlayer()
+            FlipPlayers(2) = New System.Media.SoundPlayer()
+            FlipPlayers(0).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-10.wav"
+            FlipPlayers(1).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-2.wav"
+            FlipPlayers(2).SoundLocation = Path.GetDirectoryName(Application.ExecutablePath) & "\page-flip-1.wav"
+            FlipPlayers(0).Load()
+            FlipPlayers(1).Load()
+            FlipPlayers(2).Load()
             CanSound = True
         Catch ex As Exception
             CanSound = False
@@ -145,7 +145,7 @@ Partial Class Reader
     ''' heights. Example: client 788×588 with 30 px side panels and a 40 px control bar gives
     ''' pnlMain 728×548.
     ''' </summary>
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub Reader_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         MidPanelMid = pnlMiddle.Width / 2
         pnlLeftTop.Top = 0
         pnlRightTop.Top = 0
@@ -327,7 +327,7 @@ Partial Class Reader
         FirstSetBook()
         ' When the primary data is missing or the version differs, the shelf is already shown and
         ' the book is not loaded further.
-        If LoaDPrimary() = False Then Return
+        If LoadPrimary() = False Then Return
         Me.Text = CurrentBookName
         LoadParameters()
         LoadChapters()
@@ -358,7 +358,7 @@ Partial Class Reader
         lblChapterNameRight.Location = New Point(pnlRightTop.Width - lblChapterNameRight.Width - 20, pnlRightTop.Height / 2 - lblChapterNameRight.Height / 2)
         lblChapterNoLeft.Location = New Point(10, pnlLeftTop.Height / 2 - lblChapterNoLeft.Height / 2)
         lblChapterNoRight.Location = New Point(10, pnlRightTop.Height / 2 - lblChapterNoRight.Height / 2)
-        lblLefTPageno.Location = New Point(pnlBottomLeft.Width / 2 - lblLefTPageno.Width / 2, 10)
+        lblLeftPageNo.Location = New Point(pnlBottomLeft.Width / 2 - lblLeftPageNo.Width / 2, 10)
         lblRightPageNo.Location = New Point(pnlRightBottom.Width / 2 - lblRightPageNo.Width / 2, 10)
     End Sub
     ''' <summary>
@@ -366,7 +366,7 @@ Partial Class Reader
     ''' and every parameter id has a PARAMETERS row. An exception is reported by DE and the function
     ''' falls through to False.
     ''' </summary>
-    Private Function LoaDPrimary() As Boolean
+    Private Function LoadPrimary() As Boolean
         Try
             cmRdr.Parameters.Clear()
             cmRdr.CommandText = "SELECT TITLE,SUBTITLE,AUTHOR,BOOKSIZE,PUBLISHDATE  " _
@@ -432,7 +432,7 @@ Partial Class Reader
 
     End Function
     Private Sub ArrangeParameters()
-        ' Every lookup assumes the key exists, which LoaDPrimary has checked for each parameter
+        ' Every lookup assumes the key exists, which LoadPrimary has checked for each parameter
         ' id.
         pnlLeft.BackgroundImage = ParameterList(Parameters.DESKLEFTIMAGE).Value
         If ParameterList(Parameters.DESKLEFTTILE).Value = "Y" Then
@@ -491,8 +491,8 @@ Partial Class Reader
         lblChapterNameRight.Font = ParameterList(Parameters.HEADERFONT).Value
         lblChapterNameRight.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
 
-        lblLefTPageno.Font = ParameterList(Parameters.FOOTERFONT).Value
-        lblLefTPageno.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
+        lblLeftPageNo.Font = ParameterList(Parameters.FOOTERFONT).Value
+        lblLeftPageNo.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
         lblRightPageNo.Font = ParameterList(Parameters.FOOTERFONT).Value
         lblRightPageNo.ForeColor = ParameterList(Parameters.HEADERFOOTERCOLOR).Value
 
@@ -542,7 +542,7 @@ Partial Class Reader
         lblChapterNameRight.Visible = ParameterList(Parameters.SHOWCHAPTER).Value = "Y"
         lblChapterNoLeft.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
         lblChapterNoRight.Visible = ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y"
-        lblLefTPageno.Visible = ParameterList(Parameters.SHOWPAGENO).Value = "Y"
+        lblLeftPageNo.Visible = ParameterList(Parameters.SHOWPAGENO).Value = "Y"
         lblRightPageNo.Visible = ParameterList(Parameters.SHOWPAGENO).Value = "Y"
         lblExit.Image = ParameterList(Parameters.EXITIMAGE).Value
         lblAbout.Image = ParameterList(Parameters.ABOUTIMAGE).Value
@@ -566,9 +566,9 @@ Partial Class Reader
 
         ' The right page also takes the left-page margin here. RMargin below only feeds the right
         ' box's resize handler.
-        SetMArgin(MarginType.Left, rtbLeft.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
-        SetMArgin(MarginType.Left, rtbRight.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
-        SetMArgin(MarginType.Left, rtbAck.Handle, 15)
+        SetMargin(MarginType.Left, rtbLeft.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
+        SetMargin(MarginType.Left, rtbRight.Handle, ParameterList(Parameters.PAGEMARGINLEFT).Value)
+        SetMargin(MarginType.Left, rtbAck.Handle, 15)
 
         LMargin = ParameterList(Parameters.PAGEMARGINLEFT).Value
         RMargin = ParameterList(Parameters.PAGEMARGINRIGHT).Value
@@ -603,7 +603,7 @@ Partial Class Reader
             Else
                 cnRdr = New SQLite.SQLiteConnection
             End If
-            cnRdr.ConnectionString = "Data Source=#FPATH#;Version=3;".Replace("#FPATH#", CurrentBookPath)
+            cnRdr.ConnectionString = ConnString.Replace("#FPATH#", CurrentBookPath)
             cnRdr.Open()
 
             If cmRdr IsNot Nothing Then cmRdr.Dispose()
@@ -641,7 +641,7 @@ Partial Class Reader
             PageList.Clear()
             Dim pn As Integer = 1
             ' -1 makes the first page read always count as a chapter start.
-            Dim laschapterno As Integer = -1
+            Dim lastchapterno As Integer = -1
             While drRdr.Read
                 p = New Page
                 With p
@@ -650,9 +650,9 @@ Partial Class Reader
                     .ChapterName = drRdr(1)
                     .ChapterPageNo = drRdr(2)
                     .ChapterNo = drRdr(4)
-                    If laschapterno <> .ChapterNo Then
+                    If lastchapterno <> .ChapterNo Then
                         .ChapterStart = True
-                        laschapterno = .ChapterNo
+                        lastchapterno = .ChapterNo
                     End If
                     .PageNo = pn
                     If drRdr.IsDBNull(5) Then
@@ -791,11 +791,11 @@ Partial Class Reader
         End Try
         Return Nothing
     End Function
-    Private Function LoadRichtext(ByVal parmname As String, ByVal content1 As Object, ByVal index As Integer) As String
+    Private Function LoadRichtext(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As String
         Try
             Dim TXT As String = ""
-            If content1.IsDBNull(index) = False Then
-                TXT = DecompressBytes(content1(index))
+            If content.IsDBNull(index) = False Then
+                TXT = DecompressBytes(content(index))
             End If
             Return TXT
         Catch ex As Exception
@@ -805,21 +805,17 @@ Partial Class Reader
     End Function
     Private Function GetNumber(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As Integer
         Try
-            Dim intvalue As Integer = 30
             ' A null value gives 30. A value that cannot convert to Integer throws, is reported,
             ' and the function returns 0.
-            intvalue = IIf(content.isdbnull(index), "30", content(index))
-            Return intvalue
+            Return IIf(content.isdbnull(index), "30", content(index))
         Catch ex As Exception
             DE(ex)
         End Try
     End Function
     Private Function GetCharValue(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As String
         Try
-            Dim returnvalue As String = "Y"
             ' A null flag counts as "Y", so absent yes/no settings are on.
-            returnvalue = IIf(content.isdbnull(index), "Y", content(index))
-            Return returnvalue
+            Return IIf(content.isdbnull(index), "Y", content(index))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -827,10 +823,8 @@ Partial Class Reader
     End Function
     Private Function GetBigText(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As String
         Try
-            Dim returnvalue As String = "Y"
             ' A null value gives "Notext".
-            returnvalue = IIf(content.isdbnull(index), "Notext", content(index))
-            Return returnvalue
+            Return IIf(content.isdbnull(index), "Notext", content(index))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -843,11 +837,10 @@ Partial Class Reader
     ''' </summary>
     Private Function GetFont(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As Font
         Try
-            Dim f As String = "Name=Verdana;Size=10;Style=Regular"
-            f = IIf(content.isdbnull(index), "Name=Verdana;Size=10;Style=Regular", content(index))
+            Dim f As String = IIf(content.isdbnull(index), "Name=Verdana;Size=10;Style=Regular", content(index))
             Dim fontattributes() As String = f.Split(";")
             Dim fontname As String = "Verdana"
-            Dim fontsize As Integer = "10"
+            Dim fontsize As Integer = 10
             Dim fstyle As FontStyle = FontStyle.Regular
             For Each a In fontattributes
                 Dim FA() As String = a.Split("=")
@@ -885,11 +878,9 @@ Partial Class Reader
     ''' </summary>
     Private Function GetColor(ByVal parmname As String, ByVal content As Object, ByVal index As Integer) As Color
         Try
-            Dim C As String = "0,0,0"
-            C = IIf(content.isdbnull(index), "0,0,0", content(index))
+            Dim C As String = IIf(content.isdbnull(index), "0,0,0", content(index))
             Dim cs() As String = C.Split(",")
-            Dim c1 As Color = Color.FromArgb(255, cs(0), cs(1), cs(2))
-            Return c1
+            Return Color.FromArgb(255, cs(0), cs(1), cs(2))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -943,7 +934,7 @@ Partial Class Reader
             ' The cover and the about page turn silently. Other pages play the three flip sounds
             ' in turn: 0, 1, 2, 0…
             If ptype <> PageType.FrontCover And ptype <> PageType.BackCover AndAlso CanSound Then
-                x(soundno).Play()
+                FlipPlayers(soundno).Play()
                 soundno += 1
                 If soundno >= 3 Then soundno = 0
             End If
@@ -1025,7 +1016,7 @@ Partial Class Reader
                 Case PageType.InnerPage
                     ' Lays out the panels for the current size before the page text is loaded into
                     ' them.
-                    Form1_Resize(Nothing, Nothing)
+                    Reader_Resize(Nothing, Nothing)
                     pnlAckTOC.Hide()
                     pnlShelf.Hide()
                     pnlCover.Hide()
@@ -1144,7 +1135,7 @@ Partial Class Reader
             lblChapterNoLeft.Text = P1.ChapterNo
             lblChapterNoRight.Text = IIf(P2.PageID = -999, P1.ChapterNo, P2.ChapterNo)
 
-            lblLefTPageno.Text = P1.PageNo
+            lblLeftPageNo.Text = P1.PageNo
             ' On the first page of a chapter, the running header is hidden. The DontDraw flags
             ' tell the top panel paint handlers to skip or erase the rule under the header.
             If ParameterList(Parameters.SHOWCHAPTER).Value = "Y" Or ParameterList(Parameters.SHOWCHAPTERNO).Value = "Y" Then
@@ -1332,9 +1323,9 @@ Partial Class Reader
         End If
     End Sub
     ''' <summary>
-    ''' This is wired to Click, so a single click on an entry jumps to its spread.
+    ''' A single click on an entry jumps to its spread.
     ''' </summary>
-    Private Sub lstToc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstToc.Click
+    Private Sub lstToc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstToc.Click
         Try
             If lstToc.SelectedItems.Count = 0 Then Return
             Dim tpageno As Integer = lstToc.SelectedItems(0).SubItems(1).Text
@@ -1438,7 +1429,7 @@ Partial Class Reader
             Dim LVI As ListViewItem
             For Each FX In fsl
                 shelfConn = New SQLite.SQLiteConnection
-                shelfConn.ConnectionString = "Data Source=#FPATH#;Version=3;".Replace("#FPATH#", FX)
+                shelfConn.ConnectionString = ConnString.Replace("#FPATH#", FX)
                 shelfConn.Open()
                 cmdRDR = New SQLite.SQLiteCommand
                 cmdRDR.Connection = shelfConn

@@ -47,13 +47,12 @@ Module ReaderMod
     ''' EM_SETMARGINS changes only the margin flagged in wParam; the other margin keeps its width.
     ''' lParam's low word is the left width and its high word the right width.
     ''' </summary>
-    Public Sub SetMArgin(ByVal martype As MarginType, ByVal handle As IntPtr, ByVal marginamt As Integer)
+    Public Sub SetMargin(ByVal martype As MarginType, ByVal handle As IntPtr, ByVal marginamt As Integer)
         Select Case martype
             Case MarginType.Left
-                Dim dwMargins As Integer = marginamt
-                SendMessageLong(handle, EM_SETMARGINS, (EC_LEFTMARGIN), (dwMargins))
+                SendMessageLong(handle, EM_SETMARGINS, EC_LEFTMARGIN, marginamt)
             Case MarginType.Right
-                SendMessageLong(handle, EM_SETMARGINS, (EC_RIGHTMARGIN), (marginamt << 16))
+                SendMessageLong(handle, EM_SETMARGINS, EC_RIGHTMARGIN, marginamt << 16)
         End Select
     End Sub
 

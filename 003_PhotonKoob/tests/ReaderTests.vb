@@ -137,9 +137,9 @@ Public Class ReaderTests
     Public Sub SpreadsShowTheirPagesAndPadAnOddCount()
         Using rd = Open(MakeBook(Tales & ";UPDATE PAGES SET CONTENT=@p0 WHERE ID=12", Gzip("{\rtf1 two}")))
             rd.GotoPage(2)
-            Assert.Equal({"1", "2", "one", "two", "Intro"}, {rd.lblLefTPageno.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameRight.Text})
+            Assert.Equal({"1", "2", "one", "two", "Intro"}, {rd.lblLeftPageNo.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameRight.Text})
             rd.GotoPage(3)
-            Assert.Equal({"3", "4", "three", "", "Middle"}, {rd.lblLefTPageno.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameLeft.Text})
+            Assert.Equal({"3", "4", "three", "", "Middle"}, {rd.lblLeftPageNo.Text, rd.lblRightPageNo.Text, rd.rtbLeft.Text.Trim, rd.rtbRight.Text.Trim, rd.lblChapterNameLeft.Text})
         End Using
     End Sub
 
@@ -150,7 +150,7 @@ Public Class ReaderTests
                 "UPDATE PARAMETERS SET TEXTCONTENT=@p2 WHERE PARM='SHOWCHAPTERNO'"
             Using rd = Open(MakeBook(Tales & sql, CStr(flags(0)), CStr(flags(1)), CStr(flags(2))))
                 rd.GotoPage(1)
-                Dim seen = {rd.lblLefTPageno, rd.lblChapterNameRight, rd.lblChapterNoRight}.Select(Function(l) If(l.Visible, "Y", "N"))
+                Dim seen = {rd.lblLeftPageNo, rd.lblChapterNameRight, rd.lblChapterNoRight}.Select(Function(l) If(l.Visible, "Y", "N"))
                 Assert.Equal(flags, String.Concat(seen))
                 Assert.False(rd.lblChapterNameLeft.Visible Or rd.lblChapterNoLeft.Visible)
             End Using
@@ -227,8 +227,8 @@ Public Class ReaderTests
         Using rd = Open(book)
             Press(rd, Keys.Alt Or Keys.B)
             Dim bm = Application.OpenForms.OfType(Of BookMarks).Single
-            Assert.Equal({"Q&A: Tips : Page-3"}, bm.lstBookmar.Items.Cast(Of String))
-            bm.lstBookmar.SelectedIndex = 0
+            Assert.Equal({"Q&A: Tips : Page-3"}, bm.lstBookmarks.Items.Cast(Of String))
+            bm.lstBookmarks.SelectedIndex = 0
             Application.DoEvents()
             Assert.Equal("InnerPage3", Shown(rd))
             Assert.True(rd.lblPageBookmark.Visible)
