@@ -31,7 +31,7 @@ Partial Class MainForm
         Me.gpbMeta = New System.Windows.Forms.GroupBox
         Me.lblDBVersion = New System.Windows.Forms.Label
         Me.lblCreatedby = New System.Windows.Forms.Label
-        Me.lblLasTUpdated = New System.Windows.Forms.Label
+        Me.lblLastUpdated = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.dtpPub = New System.Windows.Forms.DateTimePicker
         Me.txtAuthor = New System.Windows.Forms.TextBox
@@ -52,7 +52,7 @@ Partial Class MainForm
         Me.txtBackText = New System.Windows.Forms.TextBox
         Me.butColor = New System.Windows.Forms.Button
         Me.butFont = New System.Windows.Forms.Button
-        Me.TxtMargins = New System.Windows.Forms.TextBox
+        Me.txtMargins = New System.Windows.Forms.TextBox
         Me.cboYesNo = New System.Windows.Forms.ComboBox
         Me.tvwParameters = New System.Windows.Forms.TreeView
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
@@ -174,7 +174,7 @@ Partial Class MainForm
         '
         Me.gpbMeta.Controls.Add(Me.lblDBVersion)
         Me.gpbMeta.Controls.Add(Me.lblCreatedby)
-        Me.gpbMeta.Controls.Add(Me.lblLasTUpdated)
+        Me.gpbMeta.Controls.Add(Me.lblLastUpdated)
         Me.gpbMeta.Location = New System.Drawing.Point(20, 201)
         Me.gpbMeta.Name = "gpbMeta"
         Me.gpbMeta.Size = New System.Drawing.Size(418, 94)
@@ -199,14 +199,14 @@ Partial Class MainForm
         Me.lblCreatedby.TabIndex = 1
         Me.lblCreatedby.Text = "Createdby"
         '
-        'lblLasTUpdated
+        'lblLastUpdated
         '
-        Me.lblLasTUpdated.AutoSize = True
-        Me.lblLasTUpdated.Location = New System.Drawing.Point(15, 21)
-        Me.lblLasTUpdated.Name = "lblLasTUpdated"
-        Me.lblLasTUpdated.Size = New System.Drawing.Size(63, 13)
-        Me.lblLasTUpdated.TabIndex = 0
-        Me.lblLasTUpdated.Text = "Updated on"
+        Me.lblLastUpdated.AutoSize = True
+        Me.lblLastUpdated.Location = New System.Drawing.Point(15, 21)
+        Me.lblLastUpdated.Name = "lblLastUpdated"
+        Me.lblLastUpdated.Size = New System.Drawing.Size(63, 13)
+        Me.lblLastUpdated.TabIndex = 0
+        Me.lblLastUpdated.Text = "Updated on"
         '
         'Label1
         '
@@ -314,7 +314,7 @@ Partial Class MainForm
         Me.gpbParamReview.Controls.Add(Me.rtbPreview)
         Me.gpbParamReview.Controls.Add(Me.butColor)
         Me.gpbParamReview.Controls.Add(Me.butFont)
-        Me.gpbParamReview.Controls.Add(Me.TxtMargins)
+        Me.gpbParamReview.Controls.Add(Me.txtMargins)
         Me.gpbParamReview.Controls.Add(Me.cboYesNo)
         Me.gpbParamReview.Dock = System.Windows.Forms.DockStyle.Fill
         Me.gpbParamReview.Location = New System.Drawing.Point(205, 3)
@@ -398,13 +398,13 @@ Partial Class MainForm
         Me.butFont.UseVisualStyleBackColor = True
         Me.butFont.Visible = False
         '
-        'TxtMargins
+        'txtMargins
         '
-        Me.TxtMargins.Location = New System.Drawing.Point(6, 20)
-        Me.TxtMargins.Name = "TxtMargins"
-        Me.TxtMargins.Size = New System.Drawing.Size(53, 20)
-        Me.TxtMargins.TabIndex = 3
-        Me.TxtMargins.Visible = False
+        Me.txtMargins.Location = New System.Drawing.Point(6, 20)
+        Me.txtMargins.Name = "txtMargins"
+        Me.txtMargins.Size = New System.Drawing.Size(53, 20)
+        Me.txtMargins.TabIndex = 3
+        Me.txtMargins.Visible = False
         '
         'cboYesNo
         '
@@ -899,9 +899,9 @@ Partial Class MainForm
     Friend WithEvents tvwMain As System.Windows.Forms.TreeView
     Friend WithEvents lblBigTitle As System.Windows.Forms.Label
     Friend WithEvents cboYesNo As System.Windows.Forms.ComboBox
-    Friend WithEvents TxtMargins As System.Windows.Forms.TextBox
+    Friend WithEvents txtMargins As System.Windows.Forms.TextBox
     Friend WithEvents lblCreatedby As System.Windows.Forms.Label
-    Friend WithEvents lblLasTUpdated As System.Windows.Forms.Label
+    Friend WithEvents lblLastUpdated As System.Windows.Forms.Label
     Friend WithEvents lblDBVersion As System.Windows.Forms.Label
     Friend WithEvents tlstpSaveEtc As System.Windows.Forms.ToolStrip
     Friend WithEvents butSave As System.Windows.Forms.ToolStripButton

@@ -40,10 +40,10 @@ Partial Class MainForm
     End Sub
 
 
-    Private Sub SetFinalizeButtons(ByVal finalize As Boolean)
+    Private Sub SetFinalizeButtons(ByVal canFinalize As Boolean)
 
         'If the koob is finalized, dont add, But unlock allowed
-        If finalize Then
+        If canFinalize Then
             IsFinalized = False
             butUnlock.Visible = False
             butFinalize.Visible = True
@@ -54,7 +54,7 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
         cm.Dispose()
         dr.Close()
@@ -62,7 +62,7 @@ Partial Class MainForm
         cn.Dispose()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If Not Directory.Exists(KOOB_DIR) Then MkDir(KOOB_DIR)
             CURRENTKOOBDIR = GetSetting(Application.ProductName, "Settings", "KOOBDIR", KOOB_DIR)
@@ -72,7 +72,7 @@ Partial Class MainForm
             'Set the justify alignment for the textboxes (rtbPreview's when a rich-text parameter shows it)
             rtbContent.SelectionAlignment = TextAlign.Justify
 
-            'Set the left margina as 20 pixels. right margin will be set at runtime when resize
+            'Set the left margin as 20 pixels. right margin will be set at runtime when resize
             SetMargin(MarginType.Left, rtbContent.Handle, 20)
         Catch ex As Exception
             DE(ex)
@@ -80,7 +80,7 @@ Partial Class MainForm
     End Sub
 
     'Load the available Koobs to the treeview
-    Private Sub LoadAllKoobs(Optional ByVal k As String = "--")
+    Private Sub LoadAllKoobs(Optional ByVal bookName As String = "--")
 
         Dim files = Directory.GetFiles(CURRENTKOOBDIR, "*.koob")
 
@@ -89,8 +89,8 @@ Partial Class MainForm
             Dim tn = tvwMain.Nodes.Add(Path.GetFileNameWithoutExtension(f), _
                        Path.GetFileNameWithoutExtension(f), 0, 0)
             tn.Tag = f
-            If k <> "--" Then
-                If tn.Text.ToUpper = k.ToUpper Then tvwMain.SelectedNode = tn
+            If bookName <> "--" Then
+                If tn.Text.ToUpper = bookName.ToUpper Then tvwMain.SelectedNode = tn
             End If
         Next
 
@@ -158,7 +158,7 @@ Partial Class MainForm
             cm.CommandText = "SELECT TEXTCONTENT FROM PARAMETERS WHERE PARM=?"
             dr = cm.ExecuteReader
             If dr.Read Then
-                TxtMargins.Text = IIf(dr.IsDBNull(0), "30", dr(0))
+                txtMargins.Text = IIf(dr.IsDBNull(0), "30", dr(0))
             End If
             dr.Close()
         Catch ex As Exception
@@ -208,7 +208,7 @@ Partial Class MainForm
                 butFont.Text = IIf(dr.IsDBNull(0), "Name=Verdana;Size=10;Style=Regular", dr(0))
                 Dim fd = butFont.Text.Split(New Char() {";"c})
                 Dim name As String = "Verdana"
-                Dim size As Integer = "10"
+                Dim size As Integer = 10
                 Dim style As FontStyle = FontStyle.Regular
 
                 For Each f In fd
@@ -648,7 +648,7 @@ Partial Class MainForm
             Dim fd = New FontDialog()
             Dim ff = butFont.Text.Split(New Char() {";"c})
             Dim name As String = "Verdana"
-            Dim size As Integer = "10"
+            Dim size As Integer = 10
             Dim style As FontStyle = FontStyle.Regular
 
             For Each f In ff
@@ -728,7 +728,6 @@ Partial Class MainForm
             With cd
                 .Color = butColor.BackColor
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    Dim fore As Color = .Color
                     Dim rgb(2) As Integer
                     rgb(0) = .Color.R
                     rgb(1) = .Color.G
@@ -849,8 +848,7 @@ Partial Class MainForm
 
             With pw
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    Dim passw = .txtPW.Text
-                    CurrPw = Encrypt(passw)
+                    CurrPw = Encrypt(.txtPW.Text)
                     cm.Parameters.Clear()
                     cm.CommandText = "UPDATE PRIMARYDATA SET PASSWORD='" & CurrPw & "'"
                     cm.ExecuteNonQuery()
@@ -884,8 +882,8 @@ Partial Class MainForm
 
     Private Sub HelpContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpContentsToolStripMenuItem.Click
         Try
-            Dim url = Path.GetDirectoryName(Application.ExecutablePath)
-            System.Diagnostics.Process.Start(Path.Combine(url, "KoobReader.exe"), Chr(34) & Path.Combine(url, "Koober User Guide.koob") & Chr(34))
+            Dim folder = Path.GetDirectoryName(Application.ExecutablePath)
+            System.Diagnostics.Process.Start(Path.Combine(folder, "KoobReader.exe"), Chr(34) & Path.Combine(folder, "Koober User Guide.koob") & Chr(34))
         Catch ex As Exception
             DE(ex)
         End Try
@@ -972,7 +970,7 @@ Partial Class MainForm
         pnlPic.Visible = (e.Node.Tag = "I")
         rtbPreview.Visible = (e.Node.Tag = "R")
         cboYesNo.Visible = (e.Node.Tag = "C")
-        TxtMargins.Visible = (e.Node.Tag = "W")
+        txtMargins.Visible = (e.Node.Tag = "W")
         butFont.Visible = (e.Node.Tag = "Y")
         butColor.Visible = (e.Node.Tag = "X")
         txtBackText.Visible = (e.Node.Tag = "T")
@@ -1034,8 +1032,8 @@ Partial Class MainForm
                 Case "C"
                     value = cboYesNo.Text
                 Case "W"
-                    If Not IsNumeric(TxtMargins.Text) Then Return
-                    value = TxtMargins.Text
+                    If Not IsNumeric(txtMargins.Text) Then Return
+                    value = txtMargins.Text
                 Case "T"
                     column = "BIGTEXTCONTENT"
                     value = txtBackText.Text

@@ -128,11 +128,11 @@ Public Class MainFormTests
                 Dim icon = {"imagetype.ico", "richtext.ico", "yesno.ico", "bigtext.ico", "numeric.ico", "font.ico", "color.ico"}(kind)
                 Assert.Equal(icon, n.ImageKey)
                 mf.tvwParameters.SelectedNode = n
-                Dim shown = {mf.pnlPic, mf.rtbPreview, mf.cboYesNo, mf.txtBackText, mf.TxtMargins, mf.butFont, mf.butColor}
+                Dim shown = {mf.pnlPic, mf.rtbPreview, mf.cboYesNo, mf.txtBackText, mf.txtMargins, mf.butFont, mf.butColor}
                 Assert.Equal({CInt(kind)}, Enumerable.Range(0, 7).Where(Function(i) shown(i).Visible))
             Next
             SelectParameter(mf, "PAGEMARGINLEFT")
-            Assert.Equal("30", mf.TxtMargins.Text)
+            Assert.Equal("30", mf.txtMargins.Text)
             SelectParameter(mf, "PAGETOPIMAGE")
             Assert.Equal("Width 338 x Height 60", mf.lblHeightWidth.Text)
         End Using
@@ -162,7 +162,7 @@ Public Class MainFormTests
             mf.cboYesNo.Text = "N"
             mf.butSave.PerformClick()
             SelectParameter(mf, "PAGEMARGINRIGHT")
-            mf.TxtMargins.Text = "45"
+            mf.txtMargins.Text = "45"
             mf.butSave.PerformClick()
             SelectParameter(mf, "BACKCOVERDETAILS")
             mf.txtBackText.Text = "About the sea"
