@@ -8,7 +8,7 @@ Partial Class Reader
     Private MidX As Integer
     Private MidPanelMid As Integer
     ''' <summary>
-    ''' The currrent book path that is open
+    ''' The current book path that is open
     ''' </summary>
     ''' <remarks></remarks>
     Private CurrentBookPath As String
@@ -309,9 +309,9 @@ Partial Class Reader
         End If
 
         CurrentBookPath = bp
-        IO.Directory.CreateDirectory(TEMP_IMAGELOC1)
+        IO.Directory.CreateDirectory(TEMP_IMAGEDIR)
         ' Each extracted image file name is this prefix plus a unique id and ".png".
-        TEMP_IMAGELOC1_FILE = IO.Path.Combine(TEMP_IMAGELOC1, "temp")
+        TEMP_IMAGEPREFIX = IO.Path.Combine(TEMP_IMAGEDIR, "temp")
         pnlShelf.Hide()
         pnlMain.Hide()
         pnlTopControls.Show()
@@ -776,7 +776,7 @@ Partial Class Reader
                 Dim B As Byte() = content(index)
                 Dim BW As BinaryWriter
                 If content.isdbnull(index) = False Then
-                    Dim TEMPFILE = TEMP_IMAGELOC1_FILE & GETUNIQUEID() & ".png"
+                    Dim TEMPFILE = TEMP_IMAGEPREFIX & GETUNIQUEID() & ".png"
                     Dim SW As New StreamWriter(TEMPFILE, False)
                     BW = New BinaryWriter(SW.BaseStream)
                     BW.Write(B)
@@ -1414,8 +1414,8 @@ Partial Class Reader
         Try
             ListView1.Items.Clear()
             Dim fsl() As String = IO.Directory.GetFiles(KOOBSDIR, "*.koob")
-            IO.Directory.CreateDirectory(TEMP_IMAGELOC1)
-            TEMP_IMAGELOC1_FILE = IO.Path.Combine(TEMP_IMAGELOC1, "temp")
+            IO.Directory.CreateDirectory(TEMP_IMAGEDIR)
+            TEMP_IMAGEPREFIX = IO.Path.Combine(TEMP_IMAGEDIR, "temp")
             Dim II As Integer
             For II = ImageList1.Images.Count - 1 To 1 Step -1
                 ImageList1.Images.RemoveAt(II)
@@ -1439,7 +1439,7 @@ Partial Class Reader
                 drdr.Read()
                 If drdr.HasRows AndAlso drdr.IsDBNull(0) = False Then
                     Dim BYTES As Byte() = drdr(0)
-                    Dim TEMPFILE As String = TEMP_IMAGELOC1_FILE & GETUNIQUEID() & ".png"
+                    Dim TEMPFILE As String = TEMP_IMAGEPREFIX & GETUNIQUEID() & ".png"
                     Dim SW As New StreamWriter(TEMPFILE, False)
                     Dim BW As BinaryWriter = New BinaryWriter(SW.BaseStream)
                     BW.Write(BYTES)
@@ -1586,7 +1586,7 @@ Partial Class Reader
     End Sub
     Private Sub Reader_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Images extracted from books are written into this folder.
-        If Directory.Exists(TEMP_IMAGELOC1) = False Then MkDir(TEMP_IMAGELOC1)
+        If Directory.Exists(TEMP_IMAGEDIR) = False Then MkDir(TEMP_IMAGEDIR)
     End Sub
 
 End Class

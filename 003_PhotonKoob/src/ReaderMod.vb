@@ -10,9 +10,9 @@ Module ReaderMod
     ''' Pages stay ordered by integer key; adding the same key twice throws.
     ''' </summary>
     Public PageList As New SortedList(Of Integer, Page)
-    Public TEMP_IMAGELOC1 As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Photonic\Koober\temp"
+    Public TEMP_IMAGEDIR As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Photonic\Koober\temp"
     Public TEMP_IMAGELOC As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Photonic\Koober\temp1.png"
-    Public TEMP_IMAGELOC1_FILE As String
+    Public TEMP_IMAGEPREFIX As String
     Public KOOB_DIR = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
     Public Sub DE(ByVal ex As System.Exception)

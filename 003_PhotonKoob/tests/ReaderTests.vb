@@ -56,18 +56,18 @@ Public Class ReaderTests
             IO.File.Copy(MakeBook("UPDATE PRIMARYDATA SET TITLE=@p1,AUTHOR='Bo';UPDATE PARAMETERS SET RICHCONTENT=@p0 WHERE PARM='THUMBNAIL'", Png(), title),
                          IO.Path.Combine(folder, title & ".koob"))
         Next
-        Dim kept = TEMP_IMAGELOC1
+        Dim kept = TEMP_IMAGEDIR
         Dim rd = Open(book)
         ' As in a reader started on its shelf: no book has set the temp folder yet.
-        TEMP_IMAGELOC1 = IO.Path.Combine(folder, "temp")
-        TEMP_IMAGELOC1_FILE = Nothing
+        TEMP_IMAGEDIR = IO.Path.Combine(folder, "temp")
+        TEMP_IMAGEPREFIX = Nothing
         Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
         Assert.True(rd.pnlShelf.Visible)
         Dim items = rd.ListView1.Items.Cast(Of ListViewItem).OrderBy(Function(i) i.Text).ToList
         Assert.Equal({"Dales", "Hills", "Lakes", "Sea Tales", "Woods"}, items.Select(Function(i) i.Text.Split(vbLf)(0)))
         Assert.Equal("Sea Tales" & vbLf & " by Ann Lee", items(3).Text)
         Assert.Equal({0}, items.Select(Function(i) i.ImageIndex).Where(Function(i) i = 0))
-        Assert.Equal(4, IO.Directory.GetFiles(TEMP_IMAGELOC1, "*.png").Length)
+        Assert.Equal(4, IO.Directory.GetFiles(TEMP_IMAGEDIR, "*.png").Length)
         items(1).Selected = True
         DoubleClick(rd.ListView1)
         Assert.False(rd.pnlShelf.Visible)
@@ -75,7 +75,7 @@ Public Class ReaderTests
         Assert.Empty(Answering(Sub() Press(rd, Keys.Alt Or Keys.S)))
         Assert.Equal(5, rd.ListView1.Items.Count)
         Assert.Equal(5, rd.ImageList1.Images.Count)
-        TEMP_IMAGELOC1 = kept
+        TEMP_IMAGEDIR = kept
         Click(rd.butClosethis)
         Assert.True(rd.IsDisposed)
     End Sub
